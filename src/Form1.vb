@@ -1,0 +1,577 @@
+Public Class Form1
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+
+    End Sub
+
+    Private Sub txtPartDiameter_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPartDiameter.LostFocus
+        Dim dpdValue, dsValue, dstValue As Single
+        dpdValue = Convert.ToSingle(txtPartDiameter.Text)
+        dsValue = Convert.ToSingle(txtSpacing.Text)
+        ' Advance is kept equal to diameter + spacing. A new diameter keeps the spacing and moves
+        ' the advance, e.g. 1.0 + .15 = 1.15.
+        dstValue = dpdValue + dsValue
+
+        txtAdvance.Text = dstValue.ToString()
+
+        DisplayValues()
+    End Sub
+
+    Private Sub txtPartDiameter_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPartDiameter.KeyPress
+
+        e.Handled = NumbersOnly(e.KeyChar, txtPartDiameter)
+
+    End Sub
+    Private Function NumbersOnly(ByVal pstrChar As Char, ByVal oTextBox As TextBox) As Boolean
+
+        ' A second dot is let through when the whole text is selected, because typing replaces the
+        ' old one. GotFocus and Click select all, so this is the usual case.
+        If Convert.ToString(pstrChar) = "." And InStr(oTextBox.Text, ".") And oTextBox.SelectionLength = (oTextBox.Text.Length) Then
+            Return False
+        ElseIf (Convert.ToString(pstrChar) = "." And InStr(oTextBox.Text, ".")) Then
+            'disallow duplictate "." decimals in textbox 
+            Return True
+        ElseIf ((Not Convert.ToString(pstrChar) = ".") And (Not pstrChar = vbBack)) Then
+            Return IIf(IsNumeric(pstrChar), False, True)
+        Else
+            Return False
+        End If
+
+    End Function
+
+
+    Private Sub txtAdvance_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAdvance.KeyPress
+        e.Handled = NumbersOnly(e.KeyChar, txtAdvance)
+
+    End Sub
+
+    Private Sub txtSpacing_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSpacing.KeyPress
+        e.Handled = NumbersOnly(e.KeyChar, txtSpacing)
+
+    End Sub
+
+    Private Sub txtPartDiameter_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPartDiameter.GotFocus
+        sender.SelectAll()
+        DisplayValues()
+
+    End Sub
+
+    Private Sub txtSpacing_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSpacing.GotFocus
+        sender.SelectAll()
+        DisplayValues()
+
+    End Sub
+
+    Private Sub txtAdvance_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAdvance.GotFocus
+        sender.SelectAll()
+        DisplayValues()
+
+    End Sub
+
+    Private Sub numNoAcross_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles numNoAcross.GotFocus
+        ' Maximum is 99, so the first two characters always cover the whole value.
+        numNoAcross.Select(0, 2)
+        DisplayValues()
+
+
+    End Sub
+
+    Private Function CalculateStepAcross(ByVal x As Single) As Single
+        Dim hypotenuse As Single
+        ' With x = advance / 2 this works out to x·√3, the height of an equilateral triangle whose
+        ' side is the advance. For advance 1.15, x = 0.575 and 2·√(0.330625 − 0.08265625) =
+        ' 0.99593, which is the designer's default step across.
+        hypotenuse = Math.Sqrt(Math.Pow(x, 2) - Math.Pow((x / 2), 2)) * 2
+        Return hypotenuse
+
+    End Function
+
+    ''' <summary>
+    ''' Refreshes all three result labels from the text boxes. It runs on every focus change, so the
+    ''' labels follow the last edited values.
+    ''' </summary>
+    Private Function DisplayValues()
+
+        lblDispalyStaggeredStepAcross.Text = CalculateStepAcross(Convert.ToSingle(txtAdvance.Text) / 2)
+
+        lblDisplayStaggeredStepAround.Text = Convert.ToSingle(txtAdvance.Text) / 2
+
+        ' This must run after the step across label is written, because it parses that label's
+        ' text back.
+        lblDisplayCutToCutWidth.Text = CalculateCutWidth(Convert.ToSingle(lblDispalyStaggeredStepAcross.Text), Convert.ToSingle(txtPartDiameter.Text))
+
+
+    End Function
+
+    Private Sub txtAdvance_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAdvance.LostFocus
+        If txtAdvance.Text = "" Then
+            txtAdvance.Text = txtPartDiameter.Text
+            txtSpacing.Text = "0"
+        ElseIf Convert.ToSingle(txtAdvance.Text) = 0 Then
+            txtAdvance.Text = txtPartDiameter.Text
+            txtSpacing.Text = "0"
+        Else
+            ' Spacing is derived back from the advance so that advance = diameter + spacing still
+            ' holds. A blank or zero advance falls back to touching parts with zero spacing.
+            txtSpacing.Text = Convert.ToSingle(txtAdvance.Text) - Convert.ToSingle(txtPartDiameter.Text)
+        End If
+        DisplayValues()
+
+    End Sub
+
+    Private Sub txtSpacing_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSpacing.LostFocus
+        ' A blank or zero spacing means touching parts, so the advance becomes the diameter.
+        If txtSpacing.Text = "" Then
+            txtSpacing.Text = "0"
+            txtAdvance.Text = txtPartDiameter.Text
+        ElseIf Convert.ToSingle(txtSpacing.Text) = 0 Then
+            txtAdvance.Text = txtPartDiameter.Text
+        Else
+            txtAdvance.Text = Convert.ToSingle(txtSpacing.Text) + Convert.ToSingle(txtPartDiameter.Text)
+        End If
+        DisplayValues()
+
+    End Sub
+
+    Private Function CalculateCutWidth(ByVal xstep As Single, ByVal dia As Single) As Single
+        'number of rows = numNoAcross.value - 1
+        Dim numerrows As Single
+        Dim cutwidth As Single
+
+        numerrows = (numNoAcross.Value - 1)
+
+        ' Cut width spans n − 1 steps across plus one full diameter, edge to edge. With 3 across,
+        ' step 0.99593 and diameter 1.0 this gives 2.991858, the designer default.
+        cutwidth = (numerrows * xstep) + Convert.ToSingle(txtPartDiameter.Text)
+
+        Return cutwidth
+
+    End Function
+
+    Private Sub numNoAcross_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles numNoAcross.ValueChanged
+
+        ' The step across and step around don't depend on the count, so only the cut width is
+        ' recomputed. Nothing is done while the step label is empty.
+        If lblDispalyStaggeredStepAcross.Text = "" Then
+            Exit Sub
+        End If
+        lblDisplayCutToCutWidth.Text = CalculateCutWidth(Convert.ToSingle(lblDispalyStaggeredStepAcross.Text), Convert.ToSingle(txtPartDiameter.Text))
+
+    End Sub
+
+    Private Sub txtAdvance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAdvance.Click
+        sender.SelectAll()
+    End Sub
+
+    Private Sub txtPartDiameter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPartDiameter.Click
+        sender.SelectAll()
+
+    End Sub
+
+    Private Sub txtSpacing_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSpacing.Click
+        sender.SelectAll()
+
+    End Sub
+    Private Sub numNoAcross_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numNoAcross.Click
+        numNoAcross.Select(0, 2)
+
+    End Sub
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        lblDisplayCutToCutWidth.Text = CalculateCutWidth(Convert.ToSingle(lblDispalyStaggeredStepAcross.Text), Convert.ToSingle(txtPartDiameter.Text))
+
+    End Sub
+
+    Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
+
+    End Sub
+
+    Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
+        ' SetDataObject without the copy flag keeps the image on the clipboard only while the
+        ' program runs.
+        Clipboard.SetDataObject(PictureBox1.Image)
+
+    End Sub
+
+    Private Sub btnDisplayGraphic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisplayGraphic.Click
+
+#Region "Declarations"
+        Dim ptArray(), ptMatWidth(2), ptMatWidth1(2) As Point
+        Dim pointAcross, PointAround, PointCutWidth As Integer
+        Dim og_to_og, x, y, pc2pc, bh, bw, cts As Integer
+        Dim cix As Double
+        Dim ciy, srtpx, sqs As Single
+        Dim mcount As Integer
+#End Region
+        Dim SmallRect(2), SmallRect2(2) As Point, SmallRect3(2), SmallRect4(2) As Point
+        Dim va, vpx As PointF, blast, bfirst As PointF
+        Dim fb As Font, fontheight As Integer
+        Dim halfpt, pfactor As Integer
+        Dim ifactor As Single
+        Dim mw As Single
+
+        Dim pi3, pi2 As Single
+        Dim vx, vx1, vy1 As Single
+        Dim vy As Single
+        Dim tString As String
+        ' ifactor is pixels per unit of length: 75 at 1:1, doubled for 2:1, halved for 1:2, and
+        ' quartered in the Else branch for 1:4.
+        If rdb2to1.Checked = True Then
+            ifactor = 150
+        ElseIf rdb1to1.Checked = True Then
+            ifactor = 75
+        ElseIf rdb1to2.Checked = True Then
+            ifactor = 37.5
+        Else
+            ifactor = 18.75
+        End If
+        If rdbFnt8.Checked = True Then
+            fontheight = 8
+
+        ElseIf rdbFnt10.Checked = True Then
+            fontheight = 10
+        ElseIf rdbFnt12.Checked = True Then
+            fontheight = 12
+        Else
+            fontheight = 14
+        End If
+
+        pointAcross = Convert.ToInt32(numNoAcross.Value)
+        ' The drawing reads the result labels, so it shows whatever DisplayValues last wrote.
+        ' PointAround holds the step across in pixels and PointCutWidth the step around.
+        ' Convert.ToInt16 rounds half to even and throws OverflowException above 32767, e.g. a
+        ' diameter over about 436.9 at 1:1.
+        PointAround = Convert.ToInt16((CDbl(lblDispalyStaggeredStepAcross.Text) * ifactor))
+        PointCutWidth = Convert.ToInt16((CDbl(lblDisplayStaggeredStepAround.Text) * ifactor))
+        pc2pc = Convert.ToInt16((CDbl(txtPartDiameter.Text) * ifactor))
+        ' halfpt is an Integer, so 75 / 2 = 37.5 becomes 38. halfpt and pc2pc / 2 can therefore
+        ' differ by half a pixel.
+        halfpt = pc2pc / 2
+        pfactor = Convert.ToInt16((CDbl(txtSpacing.Text) * ifactor))
+        og_to_og = Convert.ToInt16((CDbl(txtAdvance.Text) * ifactor))
+
+
+        ' Index 0 is never used; parts are 1 to n. The control's minimum of 2 guarantees that
+        ' ptArray(2) exists.
+        ReDim ptArray(pointAcross)
+        ' This centres the row about the origin, which TranslateTransform later moves to the
+        ' bitmap centre. Each point is the top-left corner of the part's bounding square, as
+        ' DrawArc expects.
+        ptArray(1).X = (-1 * (((pointAcross - 1) * (PointAround / 2)) + halfpt))
+        ptArray(1).Y = (PointCutWidth * 1.5) - halfpt
+        ptArray(2).X = ptArray(1).X + PointAround
+        ptArray(2).Y = ptArray(1).Y - PointCutWidth
+
+        For mcount = 3 To numNoAcross.Value
+            ' Even-numbered parts sit one step around higher than odd ones; this is the stagger.
+            ' The loop starts at 3 because parts 1 and 2 are set above.
+            If mcount Mod 2 = 0 Then
+                ptArray(mcount).X = ptArray(1).X + ((mcount - 1) * PointAround)
+                ptArray(mcount).Y = ptArray(1).Y - PointCutWidth
+            Else
+                ptArray(mcount).X = ptArray(1).X + ((mcount - 1) * PointAround)
+                ptArray(mcount).Y = ptArray(1).Y
+            End If
+        Next
+
+        srtpx = (PointCutWidth * 3) + (pc2pc / 2)
+        sqs = ((pointAcross - 1) * PointAround) + pc2pc
+        bw = (sqs * 2)
+        bh = (srtpx * 2)
+        cts = CDbl(lblDisplayCutToCutWidth.Text) * ifactor
+        Dim mybitmap As Bitmap
+        ' This first bitmap only supplies a Graphics for measuring text. The final size depends on
+        ' those measurements and is set further down.
+        mybitmap = New Bitmap(bw, bh)
+        Dim g As Graphics = Graphics.FromImage(mybitmap)
+        fb = New Font(FontFamily.GenericMonospace, fontheight, FontStyle.Regular, GraphicsUnit.Point)
+        blast = g.MeasureString("Advance", fb).ToPointF
+        Dim ab As Brush
+        ab = Brushes.Black
+        va = g.MeasureString(Math.Round(Convert.ToDouble(lblDisplayStaggeredStepAround.Text), 4), fb).ToPointF
+
+        ReDim SmallRect(2)
+        SmallRect(0).X = ptArray(1).X + (pc2pc / 2) - (halfpt / 3)
+        SmallRect(0).Y = ptArray(1).Y + (pc2pc / 2) - halfpt
+        SmallRect(1).X = ptArray(1).X - (blast.X * 1.2)
+        SmallRect(1).Y = SmallRect(0).Y
+
+        ReDim SmallRect2(2)
+        SmallRect2(0).X = ptArray(1).X + (pc2pc / 2) + PointAround - (halfpt / 3)
+        SmallRect2(0).Y = ptArray(1).Y + (pc2pc / 2) - PointCutWidth - halfpt
+        SmallRect2(1).X = SmallRect(1).X
+        SmallRect2(1).Y = SmallRect2(0).Y
+
+        ' Height is three steps around plus a diameter, plus 12.5 text heights for the labels.
+        ' Width is the row plus 1.2 "Advance" widths on each side.
+        bh = (3 * PointCutWidth) + pc2pc + (blast.Y * 2.5) + (blast.Y * 10)
+        bw = ((pointAcross - 1) * PointAround) + pc2pc + (blast.X * 1.2 * 2)
+
+
+        mybitmap = New Bitmap(bw, bh)
+        g = Graphics.FromImage(mybitmap)
+        For x = 0 To bw - 1
+            For y = 0 To bh - 1
+                mybitmap.SetPixel(x, y, Color.White)
+            Next
+        Next
+
+        g.Clear(Color.White)
+
+        g.TranslateTransform(bw / 2, bh / 2)
+        vpx = g.MeasureString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb).ToPointF
+
+        Dim reddashPen, reddPen, reddashPen2 As Pen
+        reddPen = New Pen(Color.Black, 2)
+        reddashPen = New Pen(Color.Black, 1)
+        reddashPen2 = New Pen(Color.Black, 1)
+        reddPen.DashStyle = Drawing2D.DashStyle.Solid
+        reddashPen.DashStyle = Drawing2D.DashStyle.Dash
+        reddashPen2.DashStyle = Drawing2D.DashStyle.Solid
+        g.DrawArc(reddPen, ptArray(1).X, ptArray(1).Y, pc2pc, pc2pc, 0, 360)
+        g.DrawArc(reddPen, ptArray(2).X, ptArray(2).Y, pc2pc, pc2pc, 0, 360)
+        For mcount = 3 To numNoAcross.Value
+            If mcount Mod 2 = 0 Then
+                g.DrawArc(reddPen, ptArray(mcount).X, ptArray(mcount).Y, pc2pc, pc2pc, 0, 360)
+            Else
+                g.DrawArc(reddPen, ptArray(mcount).X, ptArray(mcount).Y, pc2pc, pc2pc, 0, 360)
+            End If
+        Next
+
+        ' The dashed circles show the same row one advance earlier.
+        g.DrawArc(reddashPen, ptArray(1).X, ptArray(1).Y - og_to_og, pc2pc, pc2pc, 0, 360)
+
+        mcount = 1
+        For mcount = 2 To numNoAcross.Value
+            If mcount Mod 2 = 0 Then
+                g.DrawArc(reddashPen, (ptArray(1).X + (PointAround * (mcount - 1))), (ptArray(1).Y - og_to_og - PointCutWidth), pc2pc, pc2pc, 0, 360)
+            Else
+                g.DrawArc(reddashPen, (ptArray(1).X + (PointAround * (mcount - 1))), (ptArray(1).Y - og_to_og), pc2pc, pc2pc, 0, 360)
+            End If
+        Next
+
+
+        mw = CDbl(txtMaterialWidth.Text) * ifactor
+        ReDim ptMatWidth(2)
+
+        ptMatWidth(0).X = (-1 * mw / 2)
+        ptMatWidth(0).Y = ptArray(1).Y + halfpt
+        ptMatWidth(1).X = ptMatWidth(0).X
+        ptMatWidth(1).Y = ptArray(1).Y + pc2pc + (vpx.Y * 6)
+
+        ReDim ptMatWidth1(2)
+        ptMatWidth1(0).X = ptMatWidth(0).X * -1
+        ptMatWidth1(0).Y = ptMatWidth(0).Y
+        ptMatWidth1(1).X = ptMatWidth1(0).X
+        ptMatWidth1(1).Y = ptMatWidth(1).Y
+        g.DrawLine(reddashPen2, ptMatWidth(0).X, ptMatWidth(0).Y, ptMatWidth(1).X, ptMatWidth(1).Y)
+        If ((numNoAcross.Value) Mod 2) = 0 Then
+            g.DrawLine(reddashPen2, ptMatWidth1(0).X, ptMatWidth1(0).Y - PointCutWidth, ptMatWidth1(1).X, ptMatWidth1(1).Y)
+        Else
+            g.DrawLine(reddashPen2, ptMatWidth1(0).X, ptMatWidth1(0).Y, ptMatWidth1(1).X, ptMatWidth1(1).Y)
+        End If
+
+        vpx = g.MeasureString(GetRndStr(txtMaterialWidth.Text, 4), fb).ToPointF
+        va = g.MeasureString("Material Width", fb).ToPointF
+        g.DrawString(GetRndStr(txtMaterialWidth.Text, 2), fb, ab, ptMatWidth(0).X + ((mw - vpx.X) / 2), (ptMatWidth(1).Y - (vpx.Y * 2)))
+        g.DrawString("Material Width", fb, ab, ptMatWidth(0).X + ((mw - va.X) / 2), (ptMatWidth(1).Y - va.Y))
+
+        ' Each value label is centred, and its arrows run outward from the text edges to the
+        ' extension lines.
+        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
+        g.DrawLine(reddashPen2, ptMatWidth(0).X + ((mw - va.X) / 2), Convert.ToInt16(ptMatWidth(1).Y - vpx.Y), ptMatWidth(1).X, Convert.ToInt16(ptMatWidth(1).Y - vpx.Y))
+        g.DrawLine(reddashPen2, Convert.ToInt16(ptMatWidth(0).X + ((mw - va.X) / 2) + va.X), Convert.ToInt16(ptMatWidth1(1).Y - vpx.Y), ptMatWidth1(1).X, Convert.ToInt16(ptMatWidth1(1).Y - vpx.Y))
+        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+
+        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
+        reddashPen2.StartCap = Drawing2D.LineCap.ArrowAnchor
+        ' halfpt / √2 is the x and y offset of the 45° point on the circle, so this arrow runs
+        ' along a true diameter of ghost part 2. For halfpt 38, cix ≈ 26.87.
+        cix = Math.Sqrt(halfpt * halfpt / 2)
+        vy = Convert.ToSingle(ptArray(2).Y + halfpt - og_to_og - cix)
+        vx = Convert.ToSingle(ptArray(2).X + halfpt - cix)
+        g.DrawLine(reddashPen2, vx, vy, Convert.ToSingle(ptArray(2).X + halfpt + cix), Convert.ToSingle(ptArray(2).Y - og_to_og + halfpt + cix))
+        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+
+        ciy = halfpt - cix + (1 * vpx.Y)
+        g.DrawLine(reddashPen2, vx, vy, vx - ciy, vy - ciy)
+        reddashPen2.StartCap = Drawing2D.LineCap.Flat
+        g.DrawLine(reddashPen2, vx - ciy, vy - ciy, vx - ciy + (vpx.X / 4), vy - ciy)
+        g.DrawString(GetRndStr(txtPartDiameter.Text, 4) & " Dia.", fb, ab, (vx - ciy + (vpx.X / 4)), (vy - ciy - (vpx.Y / 2)))
+
+        reddashPen2.StartCap = Drawing2D.LineCap.ArrowAnchor
+
+        vy = ptArray(1).Y + halfpt - ((halfpt + (pfactor / 2)) / 2) - og_to_og
+
+        pi3 = System.Math.Sin(60 * (System.Math.PI / 180))
+        vx = ptArray(1).X + halfpt + (pi3 * (halfpt + (pfactor / 2)))
+        pi2 = halfpt - ((halfpt + (pfactor / 2)) / 2) + (1 * vpx.Y)
+        vy1 = vy - pi2
+        pi3 = System.Math.Cos(60 * (System.Math.PI / 180))
+        vx1 = vx - (pi3 * pi2)
+        g.DrawLine(reddashPen2, vx, vy, vx1, vy1)
+        reddashPen2.StartCap = Drawing2D.LineCap.Flat
+        g.DrawLine(reddashPen2, vx1, vy1, vx1 - (vpx.X / 10), vy1)
+        vpx = g.MeasureString("Spacing", fb).ToPointF
+        g.DrawString(GetRndStr(txtSpacing.Text, 4), fb, ab, (vx1 - (vpx.X / 10) - vpx.X), (vy1 - vpx.Y))
+        g.DrawString("Spacing", fb, ab, (vx1 - (vpx.X / 10) - vpx.X), vy1)
+
+        g.DrawLine(reddashPen2, SmallRect(0).X, SmallRect(0).Y, SmallRect(1).X, SmallRect(1).Y)
+        g.DrawLine(reddashPen2, SmallRect2(0).X, SmallRect2(0).Y, SmallRect2(1).X, SmallRect2(1).Y)
+
+
+        g.DrawString(GetRndStr(lblDisplayStaggeredStepAround.Text, 4), fb, ab, SmallRect2(1).X, SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2) - (va.Y / 2))
+
+        bfirst = New PointF
+        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
+        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect(1).X + (vpx.X / 2)), Convert.ToInt16((SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2) - (va.Y / 2)) + va.Y), Convert.ToInt16(SmallRect(1).X + (vpx.X / 2)), SmallRect(0).Y)
+        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect2(1).X + (vpx.X / 2)), Convert.ToInt16((SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2) + (va.Y / 2)) - va.Y), Convert.ToInt16(SmallRect(1).X + (vpx.X / 2)), SmallRect2(0).Y)
+
+        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+
+        vpx = g.MeasureString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb).ToPointF
+
+        ReDim SmallRect3(2)
+        SmallRect3(0).X = ptArray(1).X + (pc2pc / 2) + (halfpt)
+        SmallRect3(0).Y = ptArray(1).Y + (pc2pc / 2) + (halfpt / 3)
+        SmallRect3(1).X = SmallRect3(0).X
+        SmallRect3(1).Y = ptArray(1).Y + (pc2pc / 2) + halfpt + vpx.Y
+
+        ReDim SmallRect4(2)
+        SmallRect4(0).X = ptArray(2).X + (pc2pc / 2) + (halfpt)
+        SmallRect4(0).Y = ptArray(2).Y + (pc2pc / 2) + (halfpt / 3)
+        SmallRect4(1).X = SmallRect4(0).X
+        SmallRect4(1).Y = SmallRect3(1).Y
+
+        g.DrawLine(reddashPen2, SmallRect3(0).X, SmallRect3(0).Y, SmallRect3(1).X, SmallRect3(1).Y)
+        If pointAcross > 2 Then
+            g.DrawLine(reddashPen2, SmallRect4(0).X, SmallRect4(0).Y, SmallRect4(1).X, SmallRect4(1).Y)
+        End If
+
+        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
+
+        g.DrawLine(reddashPen2, (SmallRect3(0).X + ((PointAround - vpx.X) / 2)), Convert.ToInt16(SmallRect3(1).Y - (vpx.Y / 2)), SmallRect3(1).X, Convert.ToInt16(SmallRect3(1).Y - (vpx.Y / 2)))
+        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect3(0).X + ((PointAround - vpx.X) / 2) + vpx.X), Convert.ToInt16(SmallRect4(1).Y - (vpx.Y / 2)), SmallRect4(1).X, Convert.ToInt16(SmallRect4(1).Y - (vpx.Y / 2)))
+
+        Dim bRect As SolidBrush
+        bRect = New SolidBrush(Color.White)
+        ' Blanks the area under the step across label so that lines already drawn there don't run
+        ' through the number.
+        g.FillRectangle(bRect, SmallRect3(0).X + ((PointAround - vpx.X) / 2), SmallRect3(1).Y - vpx.Y, vpx.X, vpx.Y)
+
+
+        g.DrawString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb, ab, SmallRect3(0).X + ((PointAround - vpx.X) / 2), SmallRect3(1).Y - vpx.Y)
+
+        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+
+        ReDim SmallRect(2)
+        SmallRect(0).X = ptArray(1).X
+        SmallRect(0).Y = ptArray(1).Y + halfpt + (halfpt / 3)
+        SmallRect(1).X = SmallRect(0).X
+        SmallRect(1).Y = ptArray(1).Y + (pc2pc / 2) + halfpt + (vpx.Y * 3)
+
+        ReDim SmallRect2(2)
+        ' cts comes from the displayed cut width, not from a sum of rounded pixel steps.
+        SmallRect2(0).X = ptArray(1).X + cts
+        SmallRect2(1).X = SmallRect2(0).X
+        SmallRect2(1).Y = SmallRect(1).Y
+
+        g.DrawLine(reddashPen2, SmallRect(0).X, SmallRect(0).Y, SmallRect(1).X, SmallRect(1).Y)
+        If ((numNoAcross.Value) Mod 2) = 0 Then
+            SmallRect2(0).Y = ptArray(1).Y - PointCutWidth + (pc2pc / 2) + (halfpt / 3)
+            g.DrawLine(reddashPen2, SmallRect2(0).X, SmallRect2(0).Y, SmallRect2(1).X, SmallRect2(1).Y)
+        Else
+            SmallRect2(0).Y = ptArray(1).Y + (pc2pc / 2) + (halfpt / 3)
+            g.DrawLine(reddashPen2, SmallRect2(0).X, SmallRect2(0).Y, SmallRect2(1).X, SmallRect2(1).Y)
+        End If
+
+        vpx = g.MeasureString(GetRndStr(lblDisplayCutToCutWidth.Text, 4), fb).ToPointF
+        g.DrawString(GetRndStr(lblDisplayCutToCutWidth.Text, 4), fb, ab, SmallRect(0).X + ((cts - vpx.X) / 2), SmallRect(1).Y - vpx.Y)
+
+        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
+        g.DrawLine(reddashPen2, SmallRect(0).X + ((cts - vpx.X) / 2), Convert.ToInt16(SmallRect(1).Y - (vpx.Y / 2)), SmallRect(1).X, Convert.ToInt16(SmallRect(1).Y - (vpx.Y / 2)))
+        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect(0).X + ((cts - vpx.X) / 2) + vpx.X), Convert.ToInt16(SmallRect2(1).Y - (vpx.Y / 2)), SmallRect2(1).X, Convert.ToInt16(SmallRect2(1).Y - (vpx.Y / 2)))
+        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+
+        va = g.MeasureString(GetRndStr(txtAdvance.Text, 4), fb).ToPointF
+        vpx = g.MeasureString("Advance", fb).ToPointF
+
+        ReDim SmallRect(2)
+        ' The advance dimension runs between the last part and its ghost, og_to_og apart.
+        SmallRect(0).X = ptArray(pointAcross).X + halfpt + (halfpt / 3)
+        SmallRect(0).Y = ptArray(pointAcross).Y
+        SmallRect(1).X = ptArray(pointAcross).X + pc2pc + (vpx.X * 1.15)
+        SmallRect(1).Y = SmallRect(0).Y
+
+        ReDim SmallRect2(2)
+        SmallRect2(0).X = SmallRect(0).X
+        SmallRect2(0).Y = ptArray(pointAcross).Y - og_to_og
+        SmallRect2(1).X = SmallRect(1).X
+        SmallRect2(1).Y = SmallRect2(0).Y
+
+        g.DrawLine(reddashPen2, SmallRect2(0).X, SmallRect2(0).Y, SmallRect2(1).X, SmallRect2(1).Y)
+        g.DrawLine(reddashPen2, SmallRect(0).X, SmallRect(0).Y, SmallRect(1).X, SmallRect(1).Y)
+
+        g.DrawString(GetRndStr(txtAdvance.Text, 4), fb, ab, SmallRect2(1).X - va.X, SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2) - va.Y)
+        g.DrawString("Advance", fb, ab, SmallRect2(1).X - vpx.X, SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2))
+
+        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
+        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect(1).X - (va.X / 2)), Convert.ToInt16(SmallRect(1).Y + ((SmallRect2(1).Y - SmallRect(1).Y) / 2) + va.Y), Convert.ToInt16(SmallRect(1).X - (va.X / 2)), SmallRect(0).Y)
+        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect2(1).X - (va.X / 2)), Convert.ToInt16(SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2) - va.Y), Convert.ToInt16(SmallRect2(1).X - (va.X / 2)), SmallRect2(0).Y)
+        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+
+        tString = "( " & pointAcross.ToString() & " ) UP  50% NESTED"
+        Dim fbHead As Font
+        fbHead = New Font(FontFamily.GenericMonospace, fontheight * 2, FontStyle.Regular, GraphicsUnit.Point)
+        vpx = g.MeasureString(tString, fbHead).ToPointF
+
+        PictureBox1.Width = mybitmap.Width
+        PictureBox1.Height = mybitmap.Height
+        PictureBox1.Image = mybitmap
+        PictureBox1.Refresh()
+        Dim myPoint As Point
+        myPoint.X = 0
+        myPoint.Y = 0
+        ' Location is set while scrolling is off so the picture lands at the panel's top-left.
+        ' Turning scrolling back on sizes the scroll bars to the new image.
+        pnlPictureBox.AutoScroll = False
+        PictureBox1.Location = myPoint
+        pnlPictureBox.AutoScroll = True
+        pnlPictureBox.Refresh()
+    End Sub
+
+    Private Function GetRndStr(ByVal s As String, ByVal i As Integer) As String
+
+        Dim iVal As Double
+
+        iVal = Math.Round(Convert.ToDouble(s), i)
+
+        ' The result is always padded to four decimals, whatever i is; i only sets the rounding.
+        ' "2" gives "2.0000", and "1.15" gives "1.1500".
+        If Math.Ceiling(iVal) = iVal Then
+            s = iVal.ToString & ".0000"
+        ElseIf Math.Round(Convert.ToDouble(s), 1) = iVal Then
+            s = iVal.ToString & "000"
+        ElseIf Math.Round(Convert.ToDouble(s), 2) = iVal Then
+            s = iVal.ToString & "00"
+        ElseIf Math.Round(Convert.ToDouble(s), 3) = iVal Then
+            s = iVal.ToString & "0"
+        Else
+            s = iVal.ToString
+        End If
+
+        Return s
+
+    End Function
+
+    Private Sub txtMaterialWidth_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMaterialWidth.KeyPress
+        e.Handled = NumbersOnly(e.KeyChar, txtMaterialWidth)
+
+    End Sub
+End Class
