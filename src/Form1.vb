@@ -199,6 +199,13 @@ Public Class Form1
 
     End Sub
 
+    Private Sub btnSaveImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveImage.Click
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
+            PictureBox1.Image.Save(SaveFileDialog1.FileName)
+        End If
+
+    End Sub
+
     Private Sub btnDisplayGraphic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisplayGraphic.Click
 
 #Region "Declarations"
