@@ -198,4 +198,59 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    Private Shared Iterator Function Descendants(ByVal parent As Control) As IEnumerable(Of Control)
+        For Each child As Control In parent.Controls
+            Yield child
+            For Each grandchild As Control In Descendants(child)
+                Yield grandchild
+            Next
+        Next
+    End Function
+
+    ' Clicks Save Image and answers the modal dialog from a timer that ticks inside its message
+    ' loop: types the file name and presses the button. A dialog still open after ten seconds is
+    ' closed, so that a broken job fails instead of hanging.
+    Private Shared Sub SaveImage(ByVal form As Form1, ByVal fileName As String, ByVal button As String)
+        Dim deadline As Date = Now.AddSeconds(10)
+        Using timer As New Timer()
+            timer.Interval = 200
+            AddHandler timer.Tick, Sub()
+                                       For Each dialog As Form In Application.OpenForms
+                                           If Not dialog.Modal Then Continue For
+                                           If Now > deadline Then
+                                               dialog.Close()
+                                           Else
+                                               Descendants(dialog).OfType(Of ComboBox)().First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                                               Descendants(dialog).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
+                                           End If
+                                           Return
+                                       Next
+                                   End Sub
+            timer.Start()
+            CType(Find(form, "btnSaveImage"), Button).PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveImageWritesDrawingToChosenFileAndCancelWritesNothing()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        IO.Directory.CreateDirectory(folder)
+        Try
+            Using form As New Form1()
+                form.Show()
+                Draw(form, "rdb1to1", "rdbFnt10")
+                Dim saved As String = IO.Path.Combine(folder, "layout.png")
+                SaveImage(form, saved, "Save")
+                Using image As New Bitmap(saved)
+                    Assert.Equal(CType(Find(form, "PictureBox1"), PictureBox).Image.Size, image.Size)
+                End Using
+                IO.File.Delete(saved)
+                SaveImage(form, IO.Path.Combine(folder, "cancelled.png"), "Cancel")
+                Assert.Empty(IO.Directory.GetFiles(folder))
+            End Using
+        Finally
+            IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
+
 End Class
