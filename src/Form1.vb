@@ -12,6 +12,10 @@ Public Class Form1
 
     Private Sub txtPartDiameter_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPartDiameter.LostFocus
         Dim dpdValue, dsValue, dstValue As Single
+        If Not IsNumeric(txtPartDiameter.Text) Then
+            ' A blank or bare dot keeps the old diameter, which advance - spacing still holds.
+            txtPartDiameter.Text = Convert.ToSingle(txtAdvance.Text) - Convert.ToSingle(txtSpacing.Text)
+        End If
         dpdValue = Convert.ToSingle(txtPartDiameter.Text)
         dsValue = Convert.ToSingle(txtSpacing.Text)
         ' Advance is kept equal to diameter + spacing. A new diameter keeps the spacing and moves
@@ -110,7 +114,7 @@ Public Class Form1
     End Function
 
     Private Sub txtAdvance_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAdvance.LostFocus
-        If txtAdvance.Text = "" Then
+        If Not IsNumeric(txtAdvance.Text) Then
             txtAdvance.Text = txtPartDiameter.Text
             txtSpacing.Text = "0"
         ElseIf Convert.ToSingle(txtAdvance.Text) = 0 Then
@@ -127,7 +131,7 @@ Public Class Form1
 
     Private Sub txtSpacing_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSpacing.LostFocus
         ' A blank or zero spacing means touching parts, so the advance becomes the diameter.
-        If txtSpacing.Text = "" Then
+        If Not IsNumeric(txtSpacing.Text) Then
             txtSpacing.Text = "0"
             txtAdvance.Text = txtPartDiameter.Text
         ElseIf Convert.ToSingle(txtSpacing.Text) = 0 Then
@@ -321,6 +325,8 @@ Public Class Form1
         bw = ((pointAcross - 1) * PointAround) + pc2pc + (blast.X * 1.2 * 2)
 
 
+        g.Dispose()
+        mybitmap.Dispose()
         mybitmap = New Bitmap(bw, bh)
         g = Graphics.FromImage(mybitmap)
         For x = 0 To bw - 1
@@ -364,6 +370,9 @@ Public Class Form1
         Next
 
 
+        If Not IsNumeric(txtMaterialWidth.Text) Then
+            txtMaterialWidth.Text = "0"
+        End If
         mw = CDbl(txtMaterialWidth.Text) * ifactor
         ReDim ptMatWidth(2)
 
@@ -537,6 +546,13 @@ Public Class Form1
         Dim fbHead As Font
         fbHead = New Font(FontFamily.GenericMonospace, fontheight * 2, FontStyle.Regular, GraphicsUnit.Point)
         vpx = g.MeasureString(tString, fbHead).ToPointF
+        g.Dispose()
+        fb.Dispose()
+        fbHead.Dispose()
+        reddPen.Dispose()
+        reddashPen.Dispose()
+        reddashPen2.Dispose()
+        bRect.Dispose()
 
         PictureBox1.Width = mybitmap.Width
         PictureBox1.Height = mybitmap.Height

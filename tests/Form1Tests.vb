@@ -47,6 +47,9 @@ Public Class Form1Tests
             Leave(form, "txtPartDiameter", "2.5")
             Assert.Equal("2.65", Find(form, "txtAdvance").Text)
             Assert.Equal("2.294967 1.325 7.089934", Labels(form))
+            Leave(form, "txtPartDiameter", "")
+            Assert.Equal("2.5", Find(form, "txtPartDiameter").Text)
+            Assert.Equal("2.65", Find(form, "txtAdvance").Text)
         End Using
     End Sub
 
@@ -60,6 +63,8 @@ Public Class Form1Tests
             Assert.Equal("0", Find(form, "txtSpacing").Text)
             Assert.Equal("1.0", Find(form, "txtAdvance").Text)
             Assert.Equal("0.8660254 0.5 2.732051", Labels(form))
+            Leave(form, "txtSpacing", ".")
+            Assert.Equal("0", Find(form, "txtSpacing").Text)
         End Using
     End Sub
 
@@ -69,7 +74,7 @@ Public Class Form1Tests
             Leave(form, "txtAdvance", "1.5")
             Assert.Equal("0.5", Find(form, "txtSpacing").Text)
             Assert.Equal("1.299038 0.75 3.598076", Labels(form))
-            For Each blank As String In New String() {"", "0"}
+            For Each blank As String In New String() {"", ".", "0"}
                 Leave(form, "txtSpacing", ".15")
                 Leave(form, "txtAdvance", blank)
                 Assert.Equal("1.0", Find(form, "txtAdvance").Text)
@@ -156,6 +161,10 @@ Public Class Form1Tests
                 Next
             Next
             Assert.InRange(black, 1000, image.Width * image.Height \ 4)
+            ' A blank material width is drawn as zero.
+            Find(form, "txtMaterialWidth").Text = ""
+            Draw(form, "rdb1to1", "rdbFnt10")
+            Assert.Equal("0", Find(form, "txtMaterialWidth").Text)
         End Using
     End Sub
 
