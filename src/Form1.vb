@@ -214,16 +214,16 @@ Public Class Form1
 
 #Region "Declarations"
         Dim ptArray(), ptMatWidth(2), ptMatWidth1(2) As Point
-        Dim pointAcross, PointAround, PointCutWidth As Integer
-        Dim og_to_og, x, y, pc2pc, bh, bw, cts As Integer
+        Dim pointAcross, stepAcrossPx, stepAroundPx As Integer
+        Dim og_to_og, x, y, diameterPx, bh, bw, cts As Integer
         Dim cix As Double
-        Dim ciy, srtpx, sqs As Single
+        Dim ciy, halfHeight, halfWidth As Single
         Dim mcount As Integer
 #End Region
         Dim SmallRect(2), SmallRect2(2) As Point, SmallRect3(2), SmallRect4(2) As Point
-        Dim va, vpx As PointF, blast, bfirst As PointF
+        Dim va, vpx As PointF, advanceSize, bfirst As PointF
         Dim fb As Font, fontheight As Integer
-        Dim halfpt, pfactor As Integer
+        Dim halfpt, spacingPx As Integer
         Dim ifactor As Single
         Dim mw As Single
 
@@ -255,16 +255,15 @@ Public Class Form1
 
         pointAcross = Convert.ToInt32(numNoAcross.Value)
         ' The drawing reads the result labels, so it shows whatever DisplayValues last wrote.
-        ' PointAround holds the step across in pixels and PointCutWidth the step around.
         ' Convert.ToInt16 rounds half to even and throws OverflowException above 32767, e.g. a
         ' diameter over about 436.9 at 1:1.
-        PointAround = Convert.ToInt16((CDbl(lblDispalyStaggeredStepAcross.Text) * ifactor))
-        PointCutWidth = Convert.ToInt16((CDbl(lblDisplayStaggeredStepAround.Text) * ifactor))
-        pc2pc = Convert.ToInt16((CDbl(txtPartDiameter.Text) * ifactor))
-        ' halfpt is an Integer, so 75 / 2 = 37.5 becomes 38. halfpt and pc2pc / 2 can therefore
+        stepAcrossPx = Convert.ToInt16((CDbl(lblDispalyStaggeredStepAcross.Text) * ifactor))
+        stepAroundPx = Convert.ToInt16((CDbl(lblDisplayStaggeredStepAround.Text) * ifactor))
+        diameterPx = Convert.ToInt16((CDbl(txtPartDiameter.Text) * ifactor))
+        ' halfpt is an Integer, so 75 / 2 = 37.5 becomes 38. halfpt and diameterPx / 2 can therefore
         ' differ by half a pixel.
-        halfpt = pc2pc / 2
-        pfactor = Convert.ToInt16((CDbl(txtSpacing.Text) * ifactor))
+        halfpt = diameterPx / 2
+        spacingPx = Convert.ToInt16((CDbl(txtSpacing.Text) * ifactor))
         og_to_og = Convert.ToInt16((CDbl(txtAdvance.Text) * ifactor))
 
 
@@ -274,27 +273,27 @@ Public Class Form1
         ' This centres the row about the origin, which TranslateTransform later moves to the
         ' bitmap centre. Each point is the top-left corner of the part's bounding square, as
         ' DrawArc expects.
-        ptArray(1).X = (-1 * (((pointAcross - 1) * (PointAround / 2)) + halfpt))
-        ptArray(1).Y = (PointCutWidth * 1.5) - halfpt
-        ptArray(2).X = ptArray(1).X + PointAround
-        ptArray(2).Y = ptArray(1).Y - PointCutWidth
+        ptArray(1).X = (-1 * (((pointAcross - 1) * (stepAcrossPx / 2)) + halfpt))
+        ptArray(1).Y = (stepAroundPx * 1.5) - halfpt
+        ptArray(2).X = ptArray(1).X + stepAcrossPx
+        ptArray(2).Y = ptArray(1).Y - stepAroundPx
 
         For mcount = 3 To numNoAcross.Value
             ' Even-numbered parts sit one step around higher than odd ones; this is the stagger.
             ' The loop starts at 3 because parts 1 and 2 are set above.
             If mcount Mod 2 = 0 Then
-                ptArray(mcount).X = ptArray(1).X + ((mcount - 1) * PointAround)
-                ptArray(mcount).Y = ptArray(1).Y - PointCutWidth
+                ptArray(mcount).X = ptArray(1).X + ((mcount - 1) * stepAcrossPx)
+                ptArray(mcount).Y = ptArray(1).Y - stepAroundPx
             Else
-                ptArray(mcount).X = ptArray(1).X + ((mcount - 1) * PointAround)
+                ptArray(mcount).X = ptArray(1).X + ((mcount - 1) * stepAcrossPx)
                 ptArray(mcount).Y = ptArray(1).Y
             End If
         Next
 
-        srtpx = (PointCutWidth * 3) + (pc2pc / 2)
-        sqs = ((pointAcross - 1) * PointAround) + pc2pc
-        bw = (sqs * 2)
-        bh = (srtpx * 2)
+        halfHeight = (stepAroundPx * 3) + (diameterPx / 2)
+        halfWidth = ((pointAcross - 1) * stepAcrossPx) + diameterPx
+        bw = (halfWidth * 2)
+        bh = (halfHeight * 2)
         cts = CDbl(lblDisplayCutToCutWidth.Text) * ifactor
         Dim mybitmap As Bitmap
         ' This first bitmap only supplies a Graphics for measuring text. The final size depends on
@@ -302,27 +301,27 @@ Public Class Form1
         mybitmap = New Bitmap(bw, bh)
         Dim g As Graphics = Graphics.FromImage(mybitmap)
         fb = New Font(FontFamily.GenericMonospace, fontheight, FontStyle.Regular, GraphicsUnit.Point)
-        blast = g.MeasureString("Advance", fb).ToPointF
+        advanceSize = g.MeasureString("Advance", fb).ToPointF
         Dim ab As Brush
         ab = Brushes.Black
         va = g.MeasureString(Math.Round(Convert.ToDouble(lblDisplayStaggeredStepAround.Text), 4), fb).ToPointF
 
         ReDim SmallRect(2)
-        SmallRect(0).X = ptArray(1).X + (pc2pc / 2) - (halfpt / 3)
-        SmallRect(0).Y = ptArray(1).Y + (pc2pc / 2) - halfpt
-        SmallRect(1).X = ptArray(1).X - (blast.X * 1.2)
+        SmallRect(0).X = ptArray(1).X + (diameterPx / 2) - (halfpt / 3)
+        SmallRect(0).Y = ptArray(1).Y + (diameterPx / 2) - halfpt
+        SmallRect(1).X = ptArray(1).X - (advanceSize.X * 1.2)
         SmallRect(1).Y = SmallRect(0).Y
 
         ReDim SmallRect2(2)
-        SmallRect2(0).X = ptArray(1).X + (pc2pc / 2) + PointAround - (halfpt / 3)
-        SmallRect2(0).Y = ptArray(1).Y + (pc2pc / 2) - PointCutWidth - halfpt
+        SmallRect2(0).X = ptArray(1).X + (diameterPx / 2) + stepAcrossPx - (halfpt / 3)
+        SmallRect2(0).Y = ptArray(1).Y + (diameterPx / 2) - stepAroundPx - halfpt
         SmallRect2(1).X = SmallRect(1).X
         SmallRect2(1).Y = SmallRect2(0).Y
 
         ' Height is three steps around plus a diameter, plus 12.5 text heights for the labels.
         ' Width is the row plus 1.2 "Advance" widths on each side.
-        bh = (3 * PointCutWidth) + pc2pc + (blast.Y * 2.5) + (blast.Y * 10)
-        bw = ((pointAcross - 1) * PointAround) + pc2pc + (blast.X * 1.2 * 2)
+        bh = (3 * stepAroundPx) + diameterPx + (advanceSize.Y * 2.5) + (advanceSize.Y * 10)
+        bw = ((pointAcross - 1) * stepAcrossPx) + diameterPx + (advanceSize.X * 1.2 * 2)
 
 
         g.Dispose()
@@ -347,25 +346,25 @@ Public Class Form1
         reddPen.DashStyle = Drawing2D.DashStyle.Solid
         reddashPen.DashStyle = Drawing2D.DashStyle.Dash
         reddashPen2.DashStyle = Drawing2D.DashStyle.Solid
-        g.DrawArc(reddPen, ptArray(1).X, ptArray(1).Y, pc2pc, pc2pc, 0, 360)
-        g.DrawArc(reddPen, ptArray(2).X, ptArray(2).Y, pc2pc, pc2pc, 0, 360)
+        g.DrawArc(reddPen, ptArray(1).X, ptArray(1).Y, diameterPx, diameterPx, 0, 360)
+        g.DrawArc(reddPen, ptArray(2).X, ptArray(2).Y, diameterPx, diameterPx, 0, 360)
         For mcount = 3 To numNoAcross.Value
             If mcount Mod 2 = 0 Then
-                g.DrawArc(reddPen, ptArray(mcount).X, ptArray(mcount).Y, pc2pc, pc2pc, 0, 360)
+                g.DrawArc(reddPen, ptArray(mcount).X, ptArray(mcount).Y, diameterPx, diameterPx, 0, 360)
             Else
-                g.DrawArc(reddPen, ptArray(mcount).X, ptArray(mcount).Y, pc2pc, pc2pc, 0, 360)
+                g.DrawArc(reddPen, ptArray(mcount).X, ptArray(mcount).Y, diameterPx, diameterPx, 0, 360)
             End If
         Next
 
         ' The dashed circles show the same row one advance earlier.
-        g.DrawArc(reddashPen, ptArray(1).X, ptArray(1).Y - og_to_og, pc2pc, pc2pc, 0, 360)
+        g.DrawArc(reddashPen, ptArray(1).X, ptArray(1).Y - og_to_og, diameterPx, diameterPx, 0, 360)
 
         mcount = 1
         For mcount = 2 To numNoAcross.Value
             If mcount Mod 2 = 0 Then
-                g.DrawArc(reddashPen, (ptArray(1).X + (PointAround * (mcount - 1))), (ptArray(1).Y - og_to_og - PointCutWidth), pc2pc, pc2pc, 0, 360)
+                g.DrawArc(reddashPen, (ptArray(1).X + (stepAcrossPx * (mcount - 1))), (ptArray(1).Y - og_to_og - stepAroundPx), diameterPx, diameterPx, 0, 360)
             Else
-                g.DrawArc(reddashPen, (ptArray(1).X + (PointAround * (mcount - 1))), (ptArray(1).Y - og_to_og), pc2pc, pc2pc, 0, 360)
+                g.DrawArc(reddashPen, (ptArray(1).X + (stepAcrossPx * (mcount - 1))), (ptArray(1).Y - og_to_og), diameterPx, diameterPx, 0, 360)
             End If
         Next
 
@@ -379,7 +378,7 @@ Public Class Form1
         ptMatWidth(0).X = (-1 * mw / 2)
         ptMatWidth(0).Y = ptArray(1).Y + halfpt
         ptMatWidth(1).X = ptMatWidth(0).X
-        ptMatWidth(1).Y = ptArray(1).Y + pc2pc + (vpx.Y * 6)
+        ptMatWidth(1).Y = ptArray(1).Y + diameterPx + (vpx.Y * 6)
 
         ReDim ptMatWidth1(2)
         ptMatWidth1(0).X = ptMatWidth(0).X * -1
@@ -388,7 +387,7 @@ Public Class Form1
         ptMatWidth1(1).Y = ptMatWidth(1).Y
         g.DrawLine(reddashPen2, ptMatWidth(0).X, ptMatWidth(0).Y, ptMatWidth(1).X, ptMatWidth(1).Y)
         If ((numNoAcross.Value) Mod 2) = 0 Then
-            g.DrawLine(reddashPen2, ptMatWidth1(0).X, ptMatWidth1(0).Y - PointCutWidth, ptMatWidth1(1).X, ptMatWidth1(1).Y)
+            g.DrawLine(reddashPen2, ptMatWidth1(0).X, ptMatWidth1(0).Y - stepAroundPx, ptMatWidth1(1).X, ptMatWidth1(1).Y)
         Else
             g.DrawLine(reddashPen2, ptMatWidth1(0).X, ptMatWidth1(0).Y, ptMatWidth1(1).X, ptMatWidth1(1).Y)
         End If
@@ -423,11 +422,11 @@ Public Class Form1
 
         reddashPen2.StartCap = Drawing2D.LineCap.ArrowAnchor
 
-        vy = ptArray(1).Y + halfpt - ((halfpt + (pfactor / 2)) / 2) - og_to_og
+        vy = ptArray(1).Y + halfpt - ((halfpt + (spacingPx / 2)) / 2) - og_to_og
 
         pi3 = System.Math.Sin(60 * (System.Math.PI / 180))
-        vx = ptArray(1).X + halfpt + (pi3 * (halfpt + (pfactor / 2)))
-        pi2 = halfpt - ((halfpt + (pfactor / 2)) / 2) + (1 * vpx.Y)
+        vx = ptArray(1).X + halfpt + (pi3 * (halfpt + (spacingPx / 2)))
+        pi2 = halfpt - ((halfpt + (spacingPx / 2)) / 2) + (1 * vpx.Y)
         vy1 = vy - pi2
         pi3 = System.Math.Cos(60 * (System.Math.PI / 180))
         vx1 = vx - (pi3 * pi2)
@@ -454,14 +453,14 @@ Public Class Form1
         vpx = g.MeasureString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb).ToPointF
 
         ReDim SmallRect3(2)
-        SmallRect3(0).X = ptArray(1).X + (pc2pc / 2) + (halfpt)
-        SmallRect3(0).Y = ptArray(1).Y + (pc2pc / 2) + (halfpt / 3)
+        SmallRect3(0).X = ptArray(1).X + (diameterPx / 2) + (halfpt)
+        SmallRect3(0).Y = ptArray(1).Y + (diameterPx / 2) + (halfpt / 3)
         SmallRect3(1).X = SmallRect3(0).X
-        SmallRect3(1).Y = ptArray(1).Y + (pc2pc / 2) + halfpt + vpx.Y
+        SmallRect3(1).Y = ptArray(1).Y + (diameterPx / 2) + halfpt + vpx.Y
 
         ReDim SmallRect4(2)
-        SmallRect4(0).X = ptArray(2).X + (pc2pc / 2) + (halfpt)
-        SmallRect4(0).Y = ptArray(2).Y + (pc2pc / 2) + (halfpt / 3)
+        SmallRect4(0).X = ptArray(2).X + (diameterPx / 2) + (halfpt)
+        SmallRect4(0).Y = ptArray(2).Y + (diameterPx / 2) + (halfpt / 3)
         SmallRect4(1).X = SmallRect4(0).X
         SmallRect4(1).Y = SmallRect3(1).Y
 
@@ -472,17 +471,17 @@ Public Class Form1
 
         reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
 
-        g.DrawLine(reddashPen2, (SmallRect3(0).X + ((PointAround - vpx.X) / 2)), Convert.ToInt16(SmallRect3(1).Y - (vpx.Y / 2)), SmallRect3(1).X, Convert.ToInt16(SmallRect3(1).Y - (vpx.Y / 2)))
-        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect3(0).X + ((PointAround - vpx.X) / 2) + vpx.X), Convert.ToInt16(SmallRect4(1).Y - (vpx.Y / 2)), SmallRect4(1).X, Convert.ToInt16(SmallRect4(1).Y - (vpx.Y / 2)))
+        g.DrawLine(reddashPen2, (SmallRect3(0).X + ((stepAcrossPx - vpx.X) / 2)), Convert.ToInt16(SmallRect3(1).Y - (vpx.Y / 2)), SmallRect3(1).X, Convert.ToInt16(SmallRect3(1).Y - (vpx.Y / 2)))
+        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect3(0).X + ((stepAcrossPx - vpx.X) / 2) + vpx.X), Convert.ToInt16(SmallRect4(1).Y - (vpx.Y / 2)), SmallRect4(1).X, Convert.ToInt16(SmallRect4(1).Y - (vpx.Y / 2)))
 
         Dim bRect As SolidBrush
         bRect = New SolidBrush(Color.White)
         ' Blanks the area under the step across label so that lines already drawn there don't run
         ' through the number.
-        g.FillRectangle(bRect, SmallRect3(0).X + ((PointAround - vpx.X) / 2), SmallRect3(1).Y - vpx.Y, vpx.X, vpx.Y)
+        g.FillRectangle(bRect, SmallRect3(0).X + ((stepAcrossPx - vpx.X) / 2), SmallRect3(1).Y - vpx.Y, vpx.X, vpx.Y)
 
 
-        g.DrawString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb, ab, SmallRect3(0).X + ((PointAround - vpx.X) / 2), SmallRect3(1).Y - vpx.Y)
+        g.DrawString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb, ab, SmallRect3(0).X + ((stepAcrossPx - vpx.X) / 2), SmallRect3(1).Y - vpx.Y)
 
         reddashPen2.EndCap = Drawing2D.LineCap.Flat
 
@@ -490,7 +489,7 @@ Public Class Form1
         SmallRect(0).X = ptArray(1).X
         SmallRect(0).Y = ptArray(1).Y + halfpt + (halfpt / 3)
         SmallRect(1).X = SmallRect(0).X
-        SmallRect(1).Y = ptArray(1).Y + (pc2pc / 2) + halfpt + (vpx.Y * 3)
+        SmallRect(1).Y = ptArray(1).Y + (diameterPx / 2) + halfpt + (vpx.Y * 3)
 
         ReDim SmallRect2(2)
         ' cts comes from the displayed cut width, not from a sum of rounded pixel steps.
@@ -500,10 +499,10 @@ Public Class Form1
 
         g.DrawLine(reddashPen2, SmallRect(0).X, SmallRect(0).Y, SmallRect(1).X, SmallRect(1).Y)
         If ((numNoAcross.Value) Mod 2) = 0 Then
-            SmallRect2(0).Y = ptArray(1).Y - PointCutWidth + (pc2pc / 2) + (halfpt / 3)
+            SmallRect2(0).Y = ptArray(1).Y - stepAroundPx + (diameterPx / 2) + (halfpt / 3)
             g.DrawLine(reddashPen2, SmallRect2(0).X, SmallRect2(0).Y, SmallRect2(1).X, SmallRect2(1).Y)
         Else
-            SmallRect2(0).Y = ptArray(1).Y + (pc2pc / 2) + (halfpt / 3)
+            SmallRect2(0).Y = ptArray(1).Y + (diameterPx / 2) + (halfpt / 3)
             g.DrawLine(reddashPen2, SmallRect2(0).X, SmallRect2(0).Y, SmallRect2(1).X, SmallRect2(1).Y)
         End If
 
@@ -522,7 +521,7 @@ Public Class Form1
         ' The advance dimension runs between the last part and its ghost, og_to_og apart.
         SmallRect(0).X = ptArray(pointAcross).X + halfpt + (halfpt / 3)
         SmallRect(0).Y = ptArray(pointAcross).Y
-        SmallRect(1).X = ptArray(pointAcross).X + pc2pc + (vpx.X * 1.15)
+        SmallRect(1).X = ptArray(pointAcross).X + diameterPx + (vpx.X * 1.15)
         SmallRect(1).Y = SmallRect(0).Y
 
         ReDim SmallRect2(2)
