@@ -220,14 +220,14 @@ Public Class Form1
         Dim ciy, halfHeight, halfWidth As Single
         Dim mcount As Integer
 #End Region
-        Dim SmallRect(2), SmallRect2(2) As Point, SmallRect3(2), SmallRect4(2) As Point
+        Dim extLine(2), extLine2(2) As Point, extLine3(2), extLine4(2) As Point
         Dim va, vpx As PointF, advanceSize, bfirst As PointF
         Dim fb As Font, fontheight As Integer
         Dim halfpt, spacingPx As Integer
         Dim ifactor As Single
         Dim mw As Single
 
-        Dim pi3, pi2 As Single
+        Dim trig60, leaderLength As Single
         Dim vx, vx1, vy1 As Single
         Dim vy As Single
         Dim tString As String
@@ -306,17 +306,17 @@ Public Class Form1
         ab = Brushes.Black
         va = g.MeasureString(Math.Round(Convert.ToDouble(lblDisplayStaggeredStepAround.Text), 4), fb).ToPointF
 
-        ReDim SmallRect(2)
-        SmallRect(0).X = ptArray(1).X + (diameterPx / 2) - (halfpt / 3)
-        SmallRect(0).Y = ptArray(1).Y + (diameterPx / 2) - halfpt
-        SmallRect(1).X = ptArray(1).X - (advanceSize.X * 1.2)
-        SmallRect(1).Y = SmallRect(0).Y
+        ReDim extLine(2)
+        extLine(0).X = ptArray(1).X + (diameterPx / 2) - (halfpt / 3)
+        extLine(0).Y = ptArray(1).Y + (diameterPx / 2) - halfpt
+        extLine(1).X = ptArray(1).X - (advanceSize.X * 1.2)
+        extLine(1).Y = extLine(0).Y
 
-        ReDim SmallRect2(2)
-        SmallRect2(0).X = ptArray(1).X + (diameterPx / 2) + stepAcrossPx - (halfpt / 3)
-        SmallRect2(0).Y = ptArray(1).Y + (diameterPx / 2) - stepAroundPx - halfpt
-        SmallRect2(1).X = SmallRect(1).X
-        SmallRect2(1).Y = SmallRect2(0).Y
+        ReDim extLine2(2)
+        extLine2(0).X = ptArray(1).X + (diameterPx / 2) + stepAcrossPx - (halfpt / 3)
+        extLine2(0).Y = ptArray(1).Y + (diameterPx / 2) - stepAroundPx - halfpt
+        extLine2(1).X = extLine(1).X
+        extLine2(1).Y = extLine2(0).Y
 
         ' Height is three steps around plus a diameter, plus 12.5 text heights for the labels.
         ' Width is the row plus 1.2 "Advance" widths on each side.
@@ -339,32 +339,32 @@ Public Class Form1
         g.TranslateTransform(bw / 2, bh / 2)
         vpx = g.MeasureString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb).ToPointF
 
-        Dim reddashPen, reddPen, reddashPen2 As Pen
-        reddPen = New Pen(Color.Black, 2)
-        reddashPen = New Pen(Color.Black, 1)
-        reddashPen2 = New Pen(Color.Black, 1)
-        reddPen.DashStyle = Drawing2D.DashStyle.Solid
-        reddashPen.DashStyle = Drawing2D.DashStyle.Dash
-        reddashPen2.DashStyle = Drawing2D.DashStyle.Solid
-        g.DrawArc(reddPen, ptArray(1).X, ptArray(1).Y, diameterPx, diameterPx, 0, 360)
-        g.DrawArc(reddPen, ptArray(2).X, ptArray(2).Y, diameterPx, diameterPx, 0, 360)
+        Dim ghostPen, partPen, dimensionPen As Pen
+        partPen = New Pen(Color.Black, 2)
+        ghostPen = New Pen(Color.Black, 1)
+        dimensionPen = New Pen(Color.Black, 1)
+        partPen.DashStyle = Drawing2D.DashStyle.Solid
+        ghostPen.DashStyle = Drawing2D.DashStyle.Dash
+        dimensionPen.DashStyle = Drawing2D.DashStyle.Solid
+        g.DrawArc(partPen, ptArray(1).X, ptArray(1).Y, diameterPx, diameterPx, 0, 360)
+        g.DrawArc(partPen, ptArray(2).X, ptArray(2).Y, diameterPx, diameterPx, 0, 360)
         For mcount = 3 To numNoAcross.Value
             If mcount Mod 2 = 0 Then
-                g.DrawArc(reddPen, ptArray(mcount).X, ptArray(mcount).Y, diameterPx, diameterPx, 0, 360)
+                g.DrawArc(partPen, ptArray(mcount).X, ptArray(mcount).Y, diameterPx, diameterPx, 0, 360)
             Else
-                g.DrawArc(reddPen, ptArray(mcount).X, ptArray(mcount).Y, diameterPx, diameterPx, 0, 360)
+                g.DrawArc(partPen, ptArray(mcount).X, ptArray(mcount).Y, diameterPx, diameterPx, 0, 360)
             End If
         Next
 
         ' The dashed circles show the same row one advance earlier.
-        g.DrawArc(reddashPen, ptArray(1).X, ptArray(1).Y - og_to_og, diameterPx, diameterPx, 0, 360)
+        g.DrawArc(ghostPen, ptArray(1).X, ptArray(1).Y - og_to_og, diameterPx, diameterPx, 0, 360)
 
         mcount = 1
         For mcount = 2 To numNoAcross.Value
             If mcount Mod 2 = 0 Then
-                g.DrawArc(reddashPen, (ptArray(1).X + (stepAcrossPx * (mcount - 1))), (ptArray(1).Y - og_to_og - stepAroundPx), diameterPx, diameterPx, 0, 360)
+                g.DrawArc(ghostPen, (ptArray(1).X + (stepAcrossPx * (mcount - 1))), (ptArray(1).Y - og_to_og - stepAroundPx), diameterPx, diameterPx, 0, 360)
             Else
-                g.DrawArc(reddashPen, (ptArray(1).X + (stepAcrossPx * (mcount - 1))), (ptArray(1).Y - og_to_og), diameterPx, diameterPx, 0, 360)
+                g.DrawArc(ghostPen, (ptArray(1).X + (stepAcrossPx * (mcount - 1))), (ptArray(1).Y - og_to_og), diameterPx, diameterPx, 0, 360)
             End If
         Next
 
@@ -385,11 +385,11 @@ Public Class Form1
         ptMatWidth1(0).Y = ptMatWidth(0).Y
         ptMatWidth1(1).X = ptMatWidth1(0).X
         ptMatWidth1(1).Y = ptMatWidth(1).Y
-        g.DrawLine(reddashPen2, ptMatWidth(0).X, ptMatWidth(0).Y, ptMatWidth(1).X, ptMatWidth(1).Y)
+        g.DrawLine(dimensionPen, ptMatWidth(0).X, ptMatWidth(0).Y, ptMatWidth(1).X, ptMatWidth(1).Y)
         If ((numNoAcross.Value) Mod 2) = 0 Then
-            g.DrawLine(reddashPen2, ptMatWidth1(0).X, ptMatWidth1(0).Y - stepAroundPx, ptMatWidth1(1).X, ptMatWidth1(1).Y)
+            g.DrawLine(dimensionPen, ptMatWidth1(0).X, ptMatWidth1(0).Y - stepAroundPx, ptMatWidth1(1).X, ptMatWidth1(1).Y)
         Else
-            g.DrawLine(reddashPen2, ptMatWidth1(0).X, ptMatWidth1(0).Y, ptMatWidth1(1).X, ptMatWidth1(1).Y)
+            g.DrawLine(dimensionPen, ptMatWidth1(0).X, ptMatWidth1(0).Y, ptMatWidth1(1).X, ptMatWidth1(1).Y)
         End If
 
         vpx = g.MeasureString(GetRndStr(txtMaterialWidth.Text, 4), fb).ToPointF
@@ -399,147 +399,147 @@ Public Class Form1
 
         ' Each value label is centred, and its arrows run outward from the text edges to the
         ' extension lines.
-        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
-        g.DrawLine(reddashPen2, ptMatWidth(0).X + ((mw - va.X) / 2), Convert.ToInt16(ptMatWidth(1).Y - vpx.Y), ptMatWidth(1).X, Convert.ToInt16(ptMatWidth(1).Y - vpx.Y))
-        g.DrawLine(reddashPen2, Convert.ToInt16(ptMatWidth(0).X + ((mw - va.X) / 2) + va.X), Convert.ToInt16(ptMatWidth1(1).Y - vpx.Y), ptMatWidth1(1).X, Convert.ToInt16(ptMatWidth1(1).Y - vpx.Y))
-        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+        dimensionPen.EndCap = Drawing2D.LineCap.ArrowAnchor
+        g.DrawLine(dimensionPen, ptMatWidth(0).X + ((mw - va.X) / 2), Convert.ToInt16(ptMatWidth(1).Y - vpx.Y), ptMatWidth(1).X, Convert.ToInt16(ptMatWidth(1).Y - vpx.Y))
+        g.DrawLine(dimensionPen, Convert.ToInt16(ptMatWidth(0).X + ((mw - va.X) / 2) + va.X), Convert.ToInt16(ptMatWidth1(1).Y - vpx.Y), ptMatWidth1(1).X, Convert.ToInt16(ptMatWidth1(1).Y - vpx.Y))
+        dimensionPen.EndCap = Drawing2D.LineCap.Flat
 
-        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
-        reddashPen2.StartCap = Drawing2D.LineCap.ArrowAnchor
+        dimensionPen.EndCap = Drawing2D.LineCap.ArrowAnchor
+        dimensionPen.StartCap = Drawing2D.LineCap.ArrowAnchor
         ' halfpt / √2 is the x and y offset of the 45° point on the circle, so this arrow runs
         ' along a true diameter of ghost part 2. For halfpt 38, cix ≈ 26.87.
         cix = Math.Sqrt(halfpt * halfpt / 2)
         vy = Convert.ToSingle(ptArray(2).Y + halfpt - og_to_og - cix)
         vx = Convert.ToSingle(ptArray(2).X + halfpt - cix)
-        g.DrawLine(reddashPen2, vx, vy, Convert.ToSingle(ptArray(2).X + halfpt + cix), Convert.ToSingle(ptArray(2).Y - og_to_og + halfpt + cix))
-        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+        g.DrawLine(dimensionPen, vx, vy, Convert.ToSingle(ptArray(2).X + halfpt + cix), Convert.ToSingle(ptArray(2).Y - og_to_og + halfpt + cix))
+        dimensionPen.EndCap = Drawing2D.LineCap.Flat
 
         ciy = halfpt - cix + (1 * vpx.Y)
-        g.DrawLine(reddashPen2, vx, vy, vx - ciy, vy - ciy)
-        reddashPen2.StartCap = Drawing2D.LineCap.Flat
-        g.DrawLine(reddashPen2, vx - ciy, vy - ciy, vx - ciy + (vpx.X / 4), vy - ciy)
+        g.DrawLine(dimensionPen, vx, vy, vx - ciy, vy - ciy)
+        dimensionPen.StartCap = Drawing2D.LineCap.Flat
+        g.DrawLine(dimensionPen, vx - ciy, vy - ciy, vx - ciy + (vpx.X / 4), vy - ciy)
         g.DrawString(GetRndStr(txtPartDiameter.Text, 4) & " Dia.", fb, ab, (vx - ciy + (vpx.X / 4)), (vy - ciy - (vpx.Y / 2)))
 
-        reddashPen2.StartCap = Drawing2D.LineCap.ArrowAnchor
+        dimensionPen.StartCap = Drawing2D.LineCap.ArrowAnchor
 
         vy = ptArray(1).Y + halfpt - ((halfpt + (spacingPx / 2)) / 2) - og_to_og
 
-        pi3 = System.Math.Sin(60 * (System.Math.PI / 180))
-        vx = ptArray(1).X + halfpt + (pi3 * (halfpt + (spacingPx / 2)))
-        pi2 = halfpt - ((halfpt + (spacingPx / 2)) / 2) + (1 * vpx.Y)
-        vy1 = vy - pi2
-        pi3 = System.Math.Cos(60 * (System.Math.PI / 180))
-        vx1 = vx - (pi3 * pi2)
-        g.DrawLine(reddashPen2, vx, vy, vx1, vy1)
-        reddashPen2.StartCap = Drawing2D.LineCap.Flat
-        g.DrawLine(reddashPen2, vx1, vy1, vx1 - (vpx.X / 10), vy1)
+        trig60 = System.Math.Sin(60 * (System.Math.PI / 180))
+        vx = ptArray(1).X + halfpt + (trig60 * (halfpt + (spacingPx / 2)))
+        leaderLength = halfpt - ((halfpt + (spacingPx / 2)) / 2) + (1 * vpx.Y)
+        vy1 = vy - leaderLength
+        trig60 = System.Math.Cos(60 * (System.Math.PI / 180))
+        vx1 = vx - (trig60 * leaderLength)
+        g.DrawLine(dimensionPen, vx, vy, vx1, vy1)
+        dimensionPen.StartCap = Drawing2D.LineCap.Flat
+        g.DrawLine(dimensionPen, vx1, vy1, vx1 - (vpx.X / 10), vy1)
         vpx = g.MeasureString("Spacing", fb).ToPointF
         g.DrawString(GetRndStr(txtSpacing.Text, 4), fb, ab, (vx1 - (vpx.X / 10) - vpx.X), (vy1 - vpx.Y))
         g.DrawString("Spacing", fb, ab, (vx1 - (vpx.X / 10) - vpx.X), vy1)
 
-        g.DrawLine(reddashPen2, SmallRect(0).X, SmallRect(0).Y, SmallRect(1).X, SmallRect(1).Y)
-        g.DrawLine(reddashPen2, SmallRect2(0).X, SmallRect2(0).Y, SmallRect2(1).X, SmallRect2(1).Y)
+        g.DrawLine(dimensionPen, extLine(0).X, extLine(0).Y, extLine(1).X, extLine(1).Y)
+        g.DrawLine(dimensionPen, extLine2(0).X, extLine2(0).Y, extLine2(1).X, extLine2(1).Y)
 
 
-        g.DrawString(GetRndStr(lblDisplayStaggeredStepAround.Text, 4), fb, ab, SmallRect2(1).X, SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2) - (va.Y / 2))
+        g.DrawString(GetRndStr(lblDisplayStaggeredStepAround.Text, 4), fb, ab, extLine2(1).X, extLine2(1).Y - ((extLine2(1).Y - extLine(1).Y) / 2) - (va.Y / 2))
 
         bfirst = New PointF
-        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
-        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect(1).X + (vpx.X / 2)), Convert.ToInt16((SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2) - (va.Y / 2)) + va.Y), Convert.ToInt16(SmallRect(1).X + (vpx.X / 2)), SmallRect(0).Y)
-        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect2(1).X + (vpx.X / 2)), Convert.ToInt16((SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2) + (va.Y / 2)) - va.Y), Convert.ToInt16(SmallRect(1).X + (vpx.X / 2)), SmallRect2(0).Y)
+        dimensionPen.EndCap = Drawing2D.LineCap.ArrowAnchor
+        g.DrawLine(dimensionPen, Convert.ToInt16(extLine(1).X + (vpx.X / 2)), Convert.ToInt16((extLine2(1).Y - ((extLine2(1).Y - extLine(1).Y) / 2) - (va.Y / 2)) + va.Y), Convert.ToInt16(extLine(1).X + (vpx.X / 2)), extLine(0).Y)
+        g.DrawLine(dimensionPen, Convert.ToInt16(extLine2(1).X + (vpx.X / 2)), Convert.ToInt16((extLine2(1).Y - ((extLine2(1).Y - extLine(1).Y) / 2) + (va.Y / 2)) - va.Y), Convert.ToInt16(extLine(1).X + (vpx.X / 2)), extLine2(0).Y)
 
-        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+        dimensionPen.EndCap = Drawing2D.LineCap.Flat
 
         vpx = g.MeasureString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb).ToPointF
 
-        ReDim SmallRect3(2)
-        SmallRect3(0).X = ptArray(1).X + (diameterPx / 2) + (halfpt)
-        SmallRect3(0).Y = ptArray(1).Y + (diameterPx / 2) + (halfpt / 3)
-        SmallRect3(1).X = SmallRect3(0).X
-        SmallRect3(1).Y = ptArray(1).Y + (diameterPx / 2) + halfpt + vpx.Y
+        ReDim extLine3(2)
+        extLine3(0).X = ptArray(1).X + (diameterPx / 2) + (halfpt)
+        extLine3(0).Y = ptArray(1).Y + (diameterPx / 2) + (halfpt / 3)
+        extLine3(1).X = extLine3(0).X
+        extLine3(1).Y = ptArray(1).Y + (diameterPx / 2) + halfpt + vpx.Y
 
-        ReDim SmallRect4(2)
-        SmallRect4(0).X = ptArray(2).X + (diameterPx / 2) + (halfpt)
-        SmallRect4(0).Y = ptArray(2).Y + (diameterPx / 2) + (halfpt / 3)
-        SmallRect4(1).X = SmallRect4(0).X
-        SmallRect4(1).Y = SmallRect3(1).Y
+        ReDim extLine4(2)
+        extLine4(0).X = ptArray(2).X + (diameterPx / 2) + (halfpt)
+        extLine4(0).Y = ptArray(2).Y + (diameterPx / 2) + (halfpt / 3)
+        extLine4(1).X = extLine4(0).X
+        extLine4(1).Y = extLine3(1).Y
 
-        g.DrawLine(reddashPen2, SmallRect3(0).X, SmallRect3(0).Y, SmallRect3(1).X, SmallRect3(1).Y)
+        g.DrawLine(dimensionPen, extLine3(0).X, extLine3(0).Y, extLine3(1).X, extLine3(1).Y)
         If pointAcross > 2 Then
-            g.DrawLine(reddashPen2, SmallRect4(0).X, SmallRect4(0).Y, SmallRect4(1).X, SmallRect4(1).Y)
+            g.DrawLine(dimensionPen, extLine4(0).X, extLine4(0).Y, extLine4(1).X, extLine4(1).Y)
         End If
 
-        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
+        dimensionPen.EndCap = Drawing2D.LineCap.ArrowAnchor
 
-        g.DrawLine(reddashPen2, (SmallRect3(0).X + ((stepAcrossPx - vpx.X) / 2)), Convert.ToInt16(SmallRect3(1).Y - (vpx.Y / 2)), SmallRect3(1).X, Convert.ToInt16(SmallRect3(1).Y - (vpx.Y / 2)))
-        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect3(0).X + ((stepAcrossPx - vpx.X) / 2) + vpx.X), Convert.ToInt16(SmallRect4(1).Y - (vpx.Y / 2)), SmallRect4(1).X, Convert.ToInt16(SmallRect4(1).Y - (vpx.Y / 2)))
+        g.DrawLine(dimensionPen, (extLine3(0).X + ((stepAcrossPx - vpx.X) / 2)), Convert.ToInt16(extLine3(1).Y - (vpx.Y / 2)), extLine3(1).X, Convert.ToInt16(extLine3(1).Y - (vpx.Y / 2)))
+        g.DrawLine(dimensionPen, Convert.ToInt16(extLine3(0).X + ((stepAcrossPx - vpx.X) / 2) + vpx.X), Convert.ToInt16(extLine4(1).Y - (vpx.Y / 2)), extLine4(1).X, Convert.ToInt16(extLine4(1).Y - (vpx.Y / 2)))
 
         Dim bRect As SolidBrush
         bRect = New SolidBrush(Color.White)
         ' Blanks the area under the step across label so that lines already drawn there don't run
         ' through the number.
-        g.FillRectangle(bRect, SmallRect3(0).X + ((stepAcrossPx - vpx.X) / 2), SmallRect3(1).Y - vpx.Y, vpx.X, vpx.Y)
+        g.FillRectangle(bRect, extLine3(0).X + ((stepAcrossPx - vpx.X) / 2), extLine3(1).Y - vpx.Y, vpx.X, vpx.Y)
 
 
-        g.DrawString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb, ab, SmallRect3(0).X + ((stepAcrossPx - vpx.X) / 2), SmallRect3(1).Y - vpx.Y)
+        g.DrawString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb, ab, extLine3(0).X + ((stepAcrossPx - vpx.X) / 2), extLine3(1).Y - vpx.Y)
 
-        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+        dimensionPen.EndCap = Drawing2D.LineCap.Flat
 
-        ReDim SmallRect(2)
-        SmallRect(0).X = ptArray(1).X
-        SmallRect(0).Y = ptArray(1).Y + halfpt + (halfpt / 3)
-        SmallRect(1).X = SmallRect(0).X
-        SmallRect(1).Y = ptArray(1).Y + (diameterPx / 2) + halfpt + (vpx.Y * 3)
+        ReDim extLine(2)
+        extLine(0).X = ptArray(1).X
+        extLine(0).Y = ptArray(1).Y + halfpt + (halfpt / 3)
+        extLine(1).X = extLine(0).X
+        extLine(1).Y = ptArray(1).Y + (diameterPx / 2) + halfpt + (vpx.Y * 3)
 
-        ReDim SmallRect2(2)
+        ReDim extLine2(2)
         ' cts comes from the displayed cut width, not from a sum of rounded pixel steps.
-        SmallRect2(0).X = ptArray(1).X + cts
-        SmallRect2(1).X = SmallRect2(0).X
-        SmallRect2(1).Y = SmallRect(1).Y
+        extLine2(0).X = ptArray(1).X + cts
+        extLine2(1).X = extLine2(0).X
+        extLine2(1).Y = extLine(1).Y
 
-        g.DrawLine(reddashPen2, SmallRect(0).X, SmallRect(0).Y, SmallRect(1).X, SmallRect(1).Y)
+        g.DrawLine(dimensionPen, extLine(0).X, extLine(0).Y, extLine(1).X, extLine(1).Y)
         If ((numNoAcross.Value) Mod 2) = 0 Then
-            SmallRect2(0).Y = ptArray(1).Y - stepAroundPx + (diameterPx / 2) + (halfpt / 3)
-            g.DrawLine(reddashPen2, SmallRect2(0).X, SmallRect2(0).Y, SmallRect2(1).X, SmallRect2(1).Y)
+            extLine2(0).Y = ptArray(1).Y - stepAroundPx + (diameterPx / 2) + (halfpt / 3)
+            g.DrawLine(dimensionPen, extLine2(0).X, extLine2(0).Y, extLine2(1).X, extLine2(1).Y)
         Else
-            SmallRect2(0).Y = ptArray(1).Y + (diameterPx / 2) + (halfpt / 3)
-            g.DrawLine(reddashPen2, SmallRect2(0).X, SmallRect2(0).Y, SmallRect2(1).X, SmallRect2(1).Y)
+            extLine2(0).Y = ptArray(1).Y + (diameterPx / 2) + (halfpt / 3)
+            g.DrawLine(dimensionPen, extLine2(0).X, extLine2(0).Y, extLine2(1).X, extLine2(1).Y)
         End If
 
         vpx = g.MeasureString(GetRndStr(lblDisplayCutToCutWidth.Text, 4), fb).ToPointF
-        g.DrawString(GetRndStr(lblDisplayCutToCutWidth.Text, 4), fb, ab, SmallRect(0).X + ((cts - vpx.X) / 2), SmallRect(1).Y - vpx.Y)
+        g.DrawString(GetRndStr(lblDisplayCutToCutWidth.Text, 4), fb, ab, extLine(0).X + ((cts - vpx.X) / 2), extLine(1).Y - vpx.Y)
 
-        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
-        g.DrawLine(reddashPen2, SmallRect(0).X + ((cts - vpx.X) / 2), Convert.ToInt16(SmallRect(1).Y - (vpx.Y / 2)), SmallRect(1).X, Convert.ToInt16(SmallRect(1).Y - (vpx.Y / 2)))
-        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect(0).X + ((cts - vpx.X) / 2) + vpx.X), Convert.ToInt16(SmallRect2(1).Y - (vpx.Y / 2)), SmallRect2(1).X, Convert.ToInt16(SmallRect2(1).Y - (vpx.Y / 2)))
-        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+        dimensionPen.EndCap = Drawing2D.LineCap.ArrowAnchor
+        g.DrawLine(dimensionPen, extLine(0).X + ((cts - vpx.X) / 2), Convert.ToInt16(extLine(1).Y - (vpx.Y / 2)), extLine(1).X, Convert.ToInt16(extLine(1).Y - (vpx.Y / 2)))
+        g.DrawLine(dimensionPen, Convert.ToInt16(extLine(0).X + ((cts - vpx.X) / 2) + vpx.X), Convert.ToInt16(extLine2(1).Y - (vpx.Y / 2)), extLine2(1).X, Convert.ToInt16(extLine2(1).Y - (vpx.Y / 2)))
+        dimensionPen.EndCap = Drawing2D.LineCap.Flat
 
         va = g.MeasureString(GetRndStr(txtAdvance.Text, 4), fb).ToPointF
         vpx = g.MeasureString("Advance", fb).ToPointF
 
-        ReDim SmallRect(2)
+        ReDim extLine(2)
         ' The advance dimension runs between the last part and its ghost, og_to_og apart.
-        SmallRect(0).X = ptArray(pointAcross).X + halfpt + (halfpt / 3)
-        SmallRect(0).Y = ptArray(pointAcross).Y
-        SmallRect(1).X = ptArray(pointAcross).X + diameterPx + (vpx.X * 1.15)
-        SmallRect(1).Y = SmallRect(0).Y
+        extLine(0).X = ptArray(pointAcross).X + halfpt + (halfpt / 3)
+        extLine(0).Y = ptArray(pointAcross).Y
+        extLine(1).X = ptArray(pointAcross).X + diameterPx + (vpx.X * 1.15)
+        extLine(1).Y = extLine(0).Y
 
-        ReDim SmallRect2(2)
-        SmallRect2(0).X = SmallRect(0).X
-        SmallRect2(0).Y = ptArray(pointAcross).Y - og_to_og
-        SmallRect2(1).X = SmallRect(1).X
-        SmallRect2(1).Y = SmallRect2(0).Y
+        ReDim extLine2(2)
+        extLine2(0).X = extLine(0).X
+        extLine2(0).Y = ptArray(pointAcross).Y - og_to_og
+        extLine2(1).X = extLine(1).X
+        extLine2(1).Y = extLine2(0).Y
 
-        g.DrawLine(reddashPen2, SmallRect2(0).X, SmallRect2(0).Y, SmallRect2(1).X, SmallRect2(1).Y)
-        g.DrawLine(reddashPen2, SmallRect(0).X, SmallRect(0).Y, SmallRect(1).X, SmallRect(1).Y)
+        g.DrawLine(dimensionPen, extLine2(0).X, extLine2(0).Y, extLine2(1).X, extLine2(1).Y)
+        g.DrawLine(dimensionPen, extLine(0).X, extLine(0).Y, extLine(1).X, extLine(1).Y)
 
-        g.DrawString(GetRndStr(txtAdvance.Text, 4), fb, ab, SmallRect2(1).X - va.X, SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2) - va.Y)
-        g.DrawString("Advance", fb, ab, SmallRect2(1).X - vpx.X, SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2))
+        g.DrawString(GetRndStr(txtAdvance.Text, 4), fb, ab, extLine2(1).X - va.X, extLine2(1).Y - ((extLine2(1).Y - extLine(1).Y) / 2) - va.Y)
+        g.DrawString("Advance", fb, ab, extLine2(1).X - vpx.X, extLine2(1).Y - ((extLine2(1).Y - extLine(1).Y) / 2))
 
-        reddashPen2.EndCap = Drawing2D.LineCap.ArrowAnchor
-        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect(1).X - (va.X / 2)), Convert.ToInt16(SmallRect(1).Y + ((SmallRect2(1).Y - SmallRect(1).Y) / 2) + va.Y), Convert.ToInt16(SmallRect(1).X - (va.X / 2)), SmallRect(0).Y)
-        g.DrawLine(reddashPen2, Convert.ToInt16(SmallRect2(1).X - (va.X / 2)), Convert.ToInt16(SmallRect2(1).Y - ((SmallRect2(1).Y - SmallRect(1).Y) / 2) - va.Y), Convert.ToInt16(SmallRect2(1).X - (va.X / 2)), SmallRect2(0).Y)
-        reddashPen2.EndCap = Drawing2D.LineCap.Flat
+        dimensionPen.EndCap = Drawing2D.LineCap.ArrowAnchor
+        g.DrawLine(dimensionPen, Convert.ToInt16(extLine(1).X - (va.X / 2)), Convert.ToInt16(extLine(1).Y + ((extLine2(1).Y - extLine(1).Y) / 2) + va.Y), Convert.ToInt16(extLine(1).X - (va.X / 2)), extLine(0).Y)
+        g.DrawLine(dimensionPen, Convert.ToInt16(extLine2(1).X - (va.X / 2)), Convert.ToInt16(extLine2(1).Y - ((extLine2(1).Y - extLine(1).Y) / 2) - va.Y), Convert.ToInt16(extLine2(1).X - (va.X / 2)), extLine2(0).Y)
+        dimensionPen.EndCap = Drawing2D.LineCap.Flat
 
         tString = "( " & pointAcross.ToString() & " ) UP  50% NESTED"
         Dim fbHead As Font
@@ -548,9 +548,9 @@ Public Class Form1
         g.Dispose()
         fb.Dispose()
         fbHead.Dispose()
-        reddPen.Dispose()
-        reddashPen.Dispose()
-        reddashPen2.Dispose()
+        partPen.Dispose()
+        ghostPen.Dispose()
+        dimensionPen.Dispose()
         bRect.Dispose()
 
         PictureBox1.Width = mybitmap.Width
