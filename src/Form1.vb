@@ -11,18 +11,13 @@ Public Class Form1
     End Sub
 
     Private Sub txtPartDiameter_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPartDiameter.LostFocus
-        Dim dpdValue, dsValue, dstValue As Single
         If Not IsNumeric(txtPartDiameter.Text) Then
             ' A blank or bare dot keeps the old diameter, which advance - spacing still holds.
             txtPartDiameter.Text = Convert.ToSingle(txtAdvance.Text) - Convert.ToSingle(txtSpacing.Text)
         End If
-        dpdValue = Convert.ToSingle(txtPartDiameter.Text)
-        dsValue = Convert.ToSingle(txtSpacing.Text)
         ' Advance is kept equal to diameter + spacing. A new diameter keeps the spacing and moves
         ' the advance, e.g. 1.0 + .15 = 1.15.
-        dstValue = dpdValue + dsValue
-
-        txtAdvance.Text = dstValue.ToString()
+        txtAdvance.Text = (Convert.ToSingle(txtPartDiameter.Text) + Convert.ToSingle(txtSpacing.Text)).ToString()
 
         DisplayValues()
     End Sub
@@ -36,12 +31,12 @@ Public Class Form1
 
         ' A second dot is let through when the whole text is selected, because typing replaces the
         ' old one. GotFocus and Click select all, so this is the usual case.
-        If Convert.ToString(pstrChar) = "." And InStr(oTextBox.Text, ".") And oTextBox.SelectionLength = (oTextBox.Text.Length) Then
+        If pstrChar = "." And InStr(oTextBox.Text, ".") And oTextBox.SelectionLength = (oTextBox.Text.Length) Then
             Return False
-        ElseIf (Convert.ToString(pstrChar) = "." And InStr(oTextBox.Text, ".")) Then
+        ElseIf (pstrChar = "." And InStr(oTextBox.Text, ".")) Then
             'disallow duplictate "." decimals in textbox 
             Return True
-        ElseIf ((Not Convert.ToString(pstrChar) = ".") And (Not pstrChar = vbBack)) Then
+        ElseIf ((Not pstrChar = ".") And (Not pstrChar = vbBack)) Then
             Return IIf(IsNumeric(pstrChar), False, True)
         Else
             Return False
@@ -87,12 +82,10 @@ Public Class Form1
     End Sub
 
     Private Function CalculateStepAcross(ByVal x As Single) As Single
-        Dim hypotenuse As Single
         ' With x = advance / 2 this works out to x·√3, the height of an equilateral triangle whose
         ' side is the advance. For advance 1.15, x = 0.575 and 2·√(0.330625 − 0.08265625) =
         ' 0.99593, which is the designer's default step across.
-        hypotenuse = Math.Sqrt(Math.Pow(x, 2) - Math.Pow((x / 2), 2)) * 2
-        Return hypotenuse
+        Return Math.Sqrt(Math.Pow(x, 2) - Math.Pow((x / 2), 2)) * 2
 
     End Function
 
@@ -146,15 +139,12 @@ Public Class Form1
     Private Function CalculateCutWidth(ByVal xstep As Single, ByVal dia As Single) As Single
         'number of rows = numNoAcross.value - 1
         Dim numerrows As Single
-        Dim cutwidth As Single
 
         numerrows = (numNoAcross.Value - 1)
 
         ' Cut width spans n − 1 steps across plus one full diameter, edge to edge. With 3 across,
         ' step 0.99593 and diameter 1.0 this gives 2.991858, the designer default.
-        cutwidth = (numerrows * xstep) + Convert.ToSingle(txtPartDiameter.Text)
-
-        Return cutwidth
+        Return (numerrows * xstep) + Convert.ToSingle(txtPartDiameter.Text)
 
     End Function
 
@@ -221,7 +211,7 @@ Public Class Form1
         Dim mcount As Integer
 #End Region
         Dim extLine(2), extLine2(2) As Point, extLine3(2), extLine4(2) As Point
-        Dim va, vpx As PointF, advanceSize, bfirst As PointF
+        Dim va, vpx As PointF, advanceSize As PointF
         Dim fb As Font, fontheight As Integer
         Dim halfpt, spacingPx As Integer
         Dim ifactor As Single
@@ -359,7 +349,6 @@ Public Class Form1
         ' The dashed circles show the same row one advance earlier.
         g.DrawArc(ghostPen, ptArray(1).X, ptArray(1).Y - og_to_og, diameterPx, diameterPx, 0, 360)
 
-        mcount = 1
         For mcount = 2 To numNoAcross.Value
             If mcount Mod 2 = 0 Then
                 g.DrawArc(ghostPen, (ptArray(1).X + (stepAcrossPx * (mcount - 1))), (ptArray(1).Y - og_to_og - stepAroundPx), diameterPx, diameterPx, 0, 360)
@@ -409,12 +398,12 @@ Public Class Form1
         ' halfpt / √2 is the x and y offset of the 45° point on the circle, so this arrow runs
         ' along a true diameter of ghost part 2. For halfpt 38, cix ≈ 26.87.
         cix = Math.Sqrt(halfpt * halfpt / 2)
-        vy = Convert.ToSingle(ptArray(2).Y + halfpt - og_to_og - cix)
-        vx = Convert.ToSingle(ptArray(2).X + halfpt - cix)
+        vy = ptArray(2).Y + halfpt - og_to_og - cix
+        vx = ptArray(2).X + halfpt - cix
         g.DrawLine(dimensionPen, vx, vy, Convert.ToSingle(ptArray(2).X + halfpt + cix), Convert.ToSingle(ptArray(2).Y - og_to_og + halfpt + cix))
         dimensionPen.EndCap = Drawing2D.LineCap.Flat
 
-        ciy = halfpt - cix + (1 * vpx.Y)
+        ciy = halfpt - cix + vpx.Y
         g.DrawLine(dimensionPen, vx, vy, vx - ciy, vy - ciy)
         dimensionPen.StartCap = Drawing2D.LineCap.Flat
         g.DrawLine(dimensionPen, vx - ciy, vy - ciy, vx - ciy + (vpx.X / 4), vy - ciy)
@@ -426,7 +415,7 @@ Public Class Form1
 
         trig60 = System.Math.Sin(60 * (System.Math.PI / 180))
         vx = ptArray(1).X + halfpt + (trig60 * (halfpt + (spacingPx / 2)))
-        leaderLength = halfpt - ((halfpt + (spacingPx / 2)) / 2) + (1 * vpx.Y)
+        leaderLength = halfpt - ((halfpt + (spacingPx / 2)) / 2) + vpx.Y
         vy1 = vy - leaderLength
         trig60 = System.Math.Cos(60 * (System.Math.PI / 180))
         vx1 = vx - (trig60 * leaderLength)
@@ -443,7 +432,6 @@ Public Class Form1
 
         g.DrawString(GetRndStr(lblDisplayStaggeredStepAround.Text, 4), fb, ab, extLine2(1).X, extLine2(1).Y - ((extLine2(1).Y - extLine(1).Y) / 2) - (va.Y / 2))
 
-        bfirst = New PointF
         dimensionPen.EndCap = Drawing2D.LineCap.ArrowAnchor
         g.DrawLine(dimensionPen, Convert.ToInt16(extLine(1).X + (vpx.X / 2)), Convert.ToInt16((extLine2(1).Y - ((extLine2(1).Y - extLine(1).Y) / 2) - (va.Y / 2)) + va.Y), Convert.ToInt16(extLine(1).X + (vpx.X / 2)), extLine(0).Y)
         g.DrawLine(dimensionPen, Convert.ToInt16(extLine2(1).X + (vpx.X / 2)), Convert.ToInt16((extLine2(1).Y - ((extLine2(1).Y - extLine(1).Y) / 2) + (va.Y / 2)) - va.Y), Convert.ToInt16(extLine(1).X + (vpx.X / 2)), extLine2(0).Y)
@@ -557,13 +545,10 @@ Public Class Form1
         PictureBox1.Height = mybitmap.Height
         PictureBox1.Image = mybitmap
         PictureBox1.Refresh()
-        Dim myPoint As Point
-        myPoint.X = 0
-        myPoint.Y = 0
         ' Location is set while scrolling is off so the picture lands at the panel's top-left.
         ' Turning scrolling back on sizes the scroll bars to the new image.
         pnlPictureBox.AutoScroll = False
-        PictureBox1.Location = myPoint
+        PictureBox1.Location = New Point(0, 0)
         pnlPictureBox.AutoScroll = True
         pnlPictureBox.Refresh()
     End Sub
