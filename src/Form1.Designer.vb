@@ -25,14 +25,14 @@ Partial Class Form1
     Friend WithEvents lblDisplayCutToCutWidth As System.Windows.Forms.Label
     Friend WithEvents lblCutToCutWidth As System.Windows.Forms.Label
     Friend WithEvents lblStaggeredStepAcross As System.Windows.Forms.Label
-    Friend WithEvents lblDispalyStaggeredStepAcross As System.Windows.Forms.Label
+    Friend WithEvents lblDisplayStaggeredStepAcross As System.Windows.Forms.Label
     Friend WithEvents lblStaggeredStepAround As System.Windows.Forms.Label
     Friend WithEvents lblDisplayStaggeredStepAround As System.Windows.Forms.Label
     Friend WithEvents grp50PercentLayout As System.Windows.Forms.GroupBox
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents grpAdjustableLayout As System.Windows.Forms.GroupBox
     Friend WithEvents rdbLayout50 As System.Windows.Forms.RadioButton
-    Friend WithEvents rdbAdjustableLayour As System.Windows.Forms.RadioButton
+    Friend WithEvents rdbAdjustableLayout As System.Windows.Forms.RadioButton
     Friend WithEvents btnDisplayGraphic As System.Windows.Forms.Button
     Friend WithEvents grpLayoutType As System.Windows.Forms.GroupBox
     Friend WithEvents grpFont As System.Windows.Forms.GroupBox
@@ -67,14 +67,14 @@ Partial Class Form1
         Me.lblDisplayCutToCutWidth = New System.Windows.Forms.Label
         Me.lblCutToCutWidth = New System.Windows.Forms.Label
         Me.lblStaggeredStepAcross = New System.Windows.Forms.Label
-        Me.lblDispalyStaggeredStepAcross = New System.Windows.Forms.Label
+        Me.lblDisplayStaggeredStepAcross = New System.Windows.Forms.Label
         Me.lblStaggeredStepAround = New System.Windows.Forms.Label
         Me.lblDisplayStaggeredStepAround = New System.Windows.Forms.Label
         Me.grp50PercentLayout = New System.Windows.Forms.GroupBox
         Me.PictureBox1 = New System.Windows.Forms.PictureBox
         Me.grpAdjustableLayout = New System.Windows.Forms.GroupBox
         Me.rdbLayout50 = New System.Windows.Forms.RadioButton
-        Me.rdbAdjustableLayour = New System.Windows.Forms.RadioButton
+        Me.rdbAdjustableLayout = New System.Windows.Forms.RadioButton
         Me.btnDisplayGraphic = New System.Windows.Forms.Button
         Me.grpLayoutType = New System.Windows.Forms.GroupBox
         Me.grpFont = New System.Windows.Forms.GroupBox
@@ -201,15 +201,15 @@ Partial Class Form1
         Me.lblStaggeredStepAcross.Text = "Nested Step Across:"
         Me.lblStaggeredStepAcross.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'lblDispalyStaggeredStepAcross
+        'lblDisplayStaggeredStepAcross
         '
-        Me.lblDispalyStaggeredStepAcross.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-        Me.lblDispalyStaggeredStepAcross.Location = New System.Drawing.Point(312, 32)
-        Me.lblDispalyStaggeredStepAcross.Name = "lblDispalyStaggeredStepAcross"
-        Me.lblDispalyStaggeredStepAcross.Size = New System.Drawing.Size(64, 23)
-        Me.lblDispalyStaggeredStepAcross.TabIndex = 10
-        Me.lblDispalyStaggeredStepAcross.Text = ".99592952"
-        Me.lblDispalyStaggeredStepAcross.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.lblDisplayStaggeredStepAcross.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblDisplayStaggeredStepAcross.Location = New System.Drawing.Point(312, 32)
+        Me.lblDisplayStaggeredStepAcross.Name = "lblDisplayStaggeredStepAcross"
+        Me.lblDisplayStaggeredStepAcross.Size = New System.Drawing.Size(64, 23)
+        Me.lblDisplayStaggeredStepAcross.TabIndex = 10
+        Me.lblDisplayStaggeredStepAcross.Text = ".99592952"
+        Me.lblDisplayStaggeredStepAcross.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lblStaggeredStepAround
         '
@@ -239,7 +239,7 @@ Partial Class Form1
         Me.grp50PercentLayout.Controls.Add(Me.lblDisplayCutToCutWidth)
         Me.grp50PercentLayout.Controls.Add(Me.lblCutToCutWidth)
         Me.grp50PercentLayout.Controls.Add(Me.lblStaggeredStepAcross)
-        Me.grp50PercentLayout.Controls.Add(Me.lblDispalyStaggeredStepAcross)
+        Me.grp50PercentLayout.Controls.Add(Me.lblDisplayStaggeredStepAcross)
         Me.grp50PercentLayout.Controls.Add(Me.lblStaggeredStepAround)
         Me.grp50PercentLayout.Controls.Add(Me.lblDisplayStaggeredStepAround)
         Me.grp50PercentLayout.Controls.Add(Me.txtSpacing)
@@ -278,13 +278,13 @@ Partial Class Form1
         Me.rdbLayout50.TabStop = True
         Me.rdbLayout50.Text = "50% Layout"
         '
-        'rdbAdjustableLayour
+        'rdbAdjustableLayout
         '
-        Me.rdbAdjustableLayour.Location = New System.Drawing.Point(24, 40)
-        Me.rdbAdjustableLayour.Name = "rdbAdjustableLayour"
-        Me.rdbAdjustableLayour.Size = New System.Drawing.Size(120, 24)
-        Me.rdbAdjustableLayour.TabIndex = 28
-        Me.rdbAdjustableLayour.Text = "Adjustable Layout"
+        Me.rdbAdjustableLayout.Location = New System.Drawing.Point(24, 40)
+        Me.rdbAdjustableLayout.Name = "rdbAdjustableLayout"
+        Me.rdbAdjustableLayout.Size = New System.Drawing.Size(120, 24)
+        Me.rdbAdjustableLayout.TabIndex = 28
+        Me.rdbAdjustableLayout.Text = "Adjustable Layout"
         '
         'btnDisplayGraphic
         '
@@ -299,7 +299,7 @@ Partial Class Form1
         Me.grpLayoutType.Controls.Add(Me.grpFont)
         Me.grpLayoutType.Controls.Add(Me.grpScale)
         Me.grpLayoutType.Controls.Add(Me.rdbLayout50)
-        Me.grpLayoutType.Controls.Add(Me.rdbAdjustableLayour)
+        Me.grpLayoutType.Controls.Add(Me.rdbAdjustableLayout)
         Me.grpLayoutType.Controls.Add(Me.btnDisplayGraphic)
         Me.grpLayoutType.Controls.Add(Me.btnSaveImage)
         Me.grpLayoutType.Location = New System.Drawing.Point(600, 8)

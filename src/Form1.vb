@@ -95,13 +95,13 @@ Public Class Form1
     ''' </summary>
     Private Function DisplayValues()
 
-        lblDispalyStaggeredStepAcross.Text = CalculateStepAcross(Convert.ToSingle(txtAdvance.Text) / 2)
+        lblDisplayStaggeredStepAcross.Text = CalculateStepAcross(Convert.ToSingle(txtAdvance.Text) / 2)
 
         lblDisplayStaggeredStepAround.Text = Convert.ToSingle(txtAdvance.Text) / 2
 
         ' This must run after the step across label is written, because it parses that label's
         ' text back.
-        lblDisplayCutToCutWidth.Text = CalculateCutWidth(Convert.ToSingle(lblDispalyStaggeredStepAcross.Text), Convert.ToSingle(txtPartDiameter.Text))
+        lblDisplayCutToCutWidth.Text = CalculateCutWidth(Convert.ToSingle(lblDisplayStaggeredStepAcross.Text), Convert.ToSingle(txtPartDiameter.Text))
 
 
     End Function
@@ -152,10 +152,10 @@ Public Class Form1
 
         ' The step across and step around don't depend on the count, so only the cut width is
         ' recomputed. Nothing is done while the step label is empty.
-        If lblDispalyStaggeredStepAcross.Text = "" Then
+        If lblDisplayStaggeredStepAcross.Text = "" Then
             Exit Sub
         End If
-        lblDisplayCutToCutWidth.Text = CalculateCutWidth(Convert.ToSingle(lblDispalyStaggeredStepAcross.Text), Convert.ToSingle(txtPartDiameter.Text))
+        lblDisplayCutToCutWidth.Text = CalculateCutWidth(Convert.ToSingle(lblDisplayStaggeredStepAcross.Text), Convert.ToSingle(txtPartDiameter.Text))
 
     End Sub
 
@@ -178,7 +178,7 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        lblDisplayCutToCutWidth.Text = CalculateCutWidth(Convert.ToSingle(lblDispalyStaggeredStepAcross.Text), Convert.ToSingle(txtPartDiameter.Text))
+        lblDisplayCutToCutWidth.Text = CalculateCutWidth(Convert.ToSingle(lblDisplayStaggeredStepAcross.Text), Convert.ToSingle(txtPartDiameter.Text))
 
     End Sub
 
@@ -247,7 +247,7 @@ Public Class Form1
         ' The drawing reads the result labels, so it shows whatever DisplayValues last wrote.
         ' Convert.ToInt16 rounds half to even and throws OverflowException above 32767, e.g. a
         ' diameter over about 436.9 at 1:1.
-        stepAcrossPx = Convert.ToInt16((CDbl(lblDispalyStaggeredStepAcross.Text) * ifactor))
+        stepAcrossPx = Convert.ToInt16((CDbl(lblDisplayStaggeredStepAcross.Text) * ifactor))
         stepAroundPx = Convert.ToInt16((CDbl(lblDisplayStaggeredStepAround.Text) * ifactor))
         diameterPx = Convert.ToInt16((CDbl(txtPartDiameter.Text) * ifactor))
         ' halfpt is an Integer, so 75 / 2 = 37.5 becomes 38. halfpt and diameterPx / 2 can therefore
@@ -327,7 +327,7 @@ Public Class Form1
         g.Clear(Color.White)
 
         g.TranslateTransform(bw / 2, bh / 2)
-        vpx = g.MeasureString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb).ToPointF
+        vpx = g.MeasureString(GetRndStr(lblDisplayStaggeredStepAcross.Text, 4), fb).ToPointF
 
         Dim ghostPen, partPen, dimensionPen As Pen
         partPen = New Pen(Color.Black, 2)
@@ -438,7 +438,7 @@ Public Class Form1
 
         dimensionPen.EndCap = Drawing2D.LineCap.Flat
 
-        vpx = g.MeasureString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb).ToPointF
+        vpx = g.MeasureString(GetRndStr(lblDisplayStaggeredStepAcross.Text, 4), fb).ToPointF
 
         ReDim extLine3(2)
         extLine3(0).X = ptArray(1).X + (diameterPx / 2) + (halfpt)
@@ -469,7 +469,7 @@ Public Class Form1
         g.FillRectangle(bRect, extLine3(0).X + ((stepAcrossPx - vpx.X) / 2), extLine3(1).Y - vpx.Y, vpx.X, vpx.Y)
 
 
-        g.DrawString(GetRndStr(lblDispalyStaggeredStepAcross.Text, 4), fb, ab, extLine3(0).X + ((stepAcrossPx - vpx.X) / 2), extLine3(1).Y - vpx.Y)
+        g.DrawString(GetRndStr(lblDisplayStaggeredStepAcross.Text, 4), fb, ab, extLine3(0).X + ((stepAcrossPx - vpx.X) / 2), extLine3(1).Y - vpx.Y)
 
         dimensionPen.EndCap = Drawing2D.LineCap.Flat
 

@@ -15,7 +15,7 @@ Public Class Form1Tests
     End Sub
 
     Private Shared Function Labels(ByVal form As Form1) As String
-        Return Find(form, "lblDispalyStaggeredStepAcross").Text & " " & Find(form, "lblDisplayStaggeredStepAround").Text & " " & Find(form, "lblDisplayCutToCutWidth").Text
+        Return Find(form, "lblDisplayStaggeredStepAcross").Text & " " & Find(form, "lblDisplayStaggeredStepAround").Text & " " & Find(form, "lblDisplayCutToCutWidth").Text
     End Function
 
     Private Shared Function Typed(ByVal box As Control, ByVal key As Char) As Boolean
@@ -89,7 +89,7 @@ Public Class Form1Tests
         Using form As New Form1()
             CType(Find(form, "numNoAcross"), NumericUpDown).Value = 5
             Assert.Equal("4.983718", Find(form, "lblDisplayCutToCutWidth").Text)
-            Find(form, "lblDispalyStaggeredStepAcross").Text = ""
+            Find(form, "lblDisplayStaggeredStepAcross").Text = ""
             CType(Find(form, "numNoAcross"), NumericUpDown).Value = 4
             Assert.Equal("4.983718", Find(form, "lblDisplayCutToCutWidth").Text)
         End Using
