@@ -93,7 +93,7 @@ Public Class Form1
     ''' Refreshes all three result labels from the text boxes. It runs on every focus change, so the
     ''' labels follow the last edited values.
     ''' </summary>
-    Private Function DisplayValues()
+    Private Sub DisplayValues()
 
         lblDisplayStaggeredStepAcross.Text = CalculateStepAcross(Convert.ToSingle(txtAdvance.Text) / 2)
 
@@ -104,7 +104,7 @@ Public Class Form1
         lblDisplayCutToCutWidth.Text = CalculateCutWidth(Convert.ToSingle(lblDisplayStaggeredStepAcross.Text), Convert.ToSingle(txtPartDiameter.Text))
 
 
-    End Function
+    End Sub
 
     Private Sub txtAdvance_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAdvance.LostFocus
         If Not IsNumeric(txtAdvance.Text) Then
